@@ -1,0 +1,4 @@
+Partial Public Class frmВводПравкаДоговора
+    Inherits System.Windows.Forms.Form
+
+End Class
