@@ -409,7 +409,7 @@ Partial Module L_Аналитика
                     MsgBox("Нет данных!!!")
                 Else
 
-                    Dim year_ As String = Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                    Dim year_ As String = Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
 
                     ' определение и заполнение параметров запроса и заголовочной части
 
@@ -441,7 +441,7 @@ Partial Module L_Аналитика
                         strInQuery = zc & "\Шаблоны\" & с_Шаблон(i) & ".xlsx"
                         ' The output folder is named year_month_day without zero padding, and the
                         ' same expression builds the folder name in the final message.
-                        strInQueryWrite = zc & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                        strInQueryWrite = zc & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
 
 
                         If Num = "1" Then
@@ -562,7 +562,7 @@ Partial Module L_Аналитика
                     MyEXCEL = Nothing
                     cn.Close()
                     L_Выполнение_ПБ.Close()
-                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now) & "\")
+                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now) & "\")
 
                 End If
             Catch ex As Exception

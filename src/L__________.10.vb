@@ -92,7 +92,7 @@ Partial Module L_Аналитика
                 Loop
                 rs_db.Close()
                 If Z <> 0 Then
-                    Dim STRDAt As String = Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                    Dim STRDAt As String = Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
                     sSQL = "SELECT Словарь_СубъектовРФ.НаименованиеСубъектаРФ, с_Вход.Год, Сп_ПериодОтчёта.Наименование  FROM (с_Вход INNER JOIN Словарь_СубъектовРФ ON с_Вход.КодСубъектаРФ = Словарь_СубъектовРФ.КодСубъектаРФ) INNER JOIN Сп_ПериодОтчёта ON с_Вход.Период = Сп_ПериодОтчёта.КодПериодаОтчёта;"
                     cmdDB = New OleDbCommand(sSQL, CN)
                     rs_db = cmdDB.ExecuteReader
@@ -107,7 +107,7 @@ Partial Module L_Аналитика
                     Dim XL As Object = CreateObject("Excel.Application")
                     For g = 0 To MassFileXLS.Count - 1
                         TempFileXLS = curr_dir & "\Шаблоны\" & MassFileXLS.Item(g) & ".xlsx"
-                        NEWfileXLS = curr_dir & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                        NEWfileXLS = curr_dir & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
                         ' Only codes 1 to 5 map to a file name prefix. Any other Num leaves
                         ' NameFile_Out unassigned before it is used.
                         If Num = "1" Then
@@ -214,7 +214,7 @@ Partial Module L_Аналитика
                     ' The progress form is closed only on success. The Catch block does not close
                     ' it.
                     Pr_6BRIDEMEX_tmp.L_Выполнение_ПБ.Close()
-                    MsgBox("Файлы сохранены в папку" & " \Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now) & "\")
+                    MsgBox("Файлы сохранены в папку" & " \Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now) & "\")
                 Else
                     MsgBox("Нет данных!!!")
                 End If

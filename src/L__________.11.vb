@@ -48,7 +48,7 @@ Partial Module L_Аналитика
 
 
                 If RowsKol <> 0 Then
-                    Dim dateobtain As String = Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                    Dim dateobtain As String = Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
                     strSQL = "SELECT Словарь_СубъектовРФ.НаименованиеСубъектаРФ, с_Вход.Год, Сп_ПериодОтчёта.Наименование " &
 " FROM (с_Вход INNER JOIN Словарь_СубъектовРФ ON с_Вход.КодСубъектаРФ = Словарь_СубъектовРФ.КодСубъектаРФ) " &
 "INNER JOIN Сп_ПериодОтчёта ON с_Вход.Период = Сп_ПериодОтчёта.КодПериодаОтчёта;"
@@ -66,7 +66,7 @@ Partial Module L_Аналитика
                         Dim strFileTemplate = strArchivePath & "\Шаблоны\" & strFile1(k) & ".xlsx"
                         ' Month and day are not zero-padded, so this name can differ from a
                         ' zero-padded date folder.
-                        Dim strFileSave = strArchivePath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                        Dim strFileSave = strArchivePath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
 
                         Dim str As String
                         ' Num must be "1" to "5" for an output name to be built. Left drops the
@@ -195,7 +195,7 @@ Partial Module L_Аналитика
                     objExcel = Nothing
                     connect.Close()
                     L_Выполнение_ПБ.Close()
-                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now) & "\")
+                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now) & "\")
                 Else
                     MsgBox("Нет данных!!!")
                 End If

@@ -739,7 +739,7 @@ Partial Module L_Аналитика
                 End While
                 drs.Close()
                 If kkk <> 0 Then
-                    Dim ДатаПроведенияОкончания As String = Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                    Dim ДатаПроведенияОкончания As String = Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
                     Выражение = "SELECT Словарь_СубъектовРФ.НаименованиеСубъектаРФ, с_Вход.Год, Сп_ПериодОтчёта.Наименование " &
                              " FROM (с_Вход INNER JOIN Словарь_СубъектовРФ ON с_Вход.КодСубъектаРФ = Словарь_СубъектовРФ.КодСубъектаРФ) INNER JOIN Сп_ПериодОтчёта ON с_Вход.Период = Сп_ПериодОтчёта.КодПериодаОтчёта;"
                     cmd = New OleDbCommand(Выражение, cn)
@@ -761,7 +761,7 @@ Partial Module L_Аналитика
                         ' The folder name is built from Year, Month and Day of Now without zero
                         ' padding, so single-digit months and days give one digit. It must name
                         ' the same folder as the message at the end.
-                        Dim ПутьРасчет As String = ПутьШаблона & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                        Dim ПутьРасчет As String = ПутьШаблона & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
 
                         ' Only the codes "1" to "5" assign ПутьОтчета. The file name is a prefix
                         ' for the right type plus the template name without its last 13 characters
@@ -869,7 +869,7 @@ Partial Module L_Аналитика
                     oApp = Nothing
                     cn.Close()
                     L_Выполнение_ПБ.Close()
-                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now) & "\")
+                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now) & "\")
                 Else
                     MsgBox("Нет данных!!!")
                 End If

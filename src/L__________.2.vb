@@ -19,7 +19,7 @@ Partial Module L_Аналитика
                 Dim pDate As String = ""
                 Dim pSubjectName As String = ""
                 ' Month and day are not zero-padded in the folder name.
-                Dim PathOUTFile As String = strPath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                Dim PathOUTFile As String = strPath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
                 Dim strYear As String = Year(Now)
                 Dim strFileXLTX As String = strPath & "\Шаблоны\Сведения о договорах_субъект.xlsx"
                 ' This check runs before the connection is opened, so a missing template ends the
@@ -226,7 +226,7 @@ Partial Module L_Аналитика
                 If iCntOO <> 0 Then
 
                     Dim fileNameSave As String
-                    fileNameSave = Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                    fileNameSave = Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
 
                     '----  ЭКСЕЛЬ
                     XL = CreateObject("Excel.Application")

@@ -43,13 +43,13 @@ Partial Module L_Аналитика
 
                 If NomPП <> 0 Then
 
-                    ДатаДоговора_Год = Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                    ДатаДоговора_Год = Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
 
                     Dim NameFormOut As String
 
                     ' Month and day are not zero-padded. The folder name must match the path given
                     ' in the message shown at the end.
-                    dirLesPdf = dir + "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                    dirLesPdf = dir + "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
                     ' Codes 1 to 5 each map to their own output file name.
                     If Num = "1" Then
                         NameFormOut = dirLesPdf & "\6-ОИП_аренда_1_ОбщиеСведения.xlsx"
@@ -164,7 +164,7 @@ Partial Module L_Аналитика
 
                     My.Forms.L_Выполнение_ПБ.Close()
 
-                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now) & "\")
+                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now) & "\")
                 Else
                     MsgBox("Нет данных!!!")
                 End If

@@ -130,7 +130,7 @@ Partial Module L_Аналитика
                 If k <> 0 Then
 
                     'Определение текущего периода
-                    Dim strPer As String = Year(Now()) & "_" & Month(Now()) & "_" & Day(Now())
+                    Dim strPer As String = Year(Now()) & "_" & Month(Now()) & "_" & DateAndTime.Day(Now())
                     'Сведения о пользователе
                     strSQL = "SELECT Словарь_СубъектовРФ.НаименованиеСубъектаРФ, с_Вход.Год, Сп_ПериодОтчёта.Наименование  FROM (с_Вход INNER JOIN Словарь_СубъектовРФ ON с_Вход.КодСубъектаРФ = Словарь_СубъектовРФ.КодСубъектаРФ) INNER JOIN Сп_ПериодОтчёта ON с_Вход.Период = Сп_ПериодОтчёта.КодПериодаОтчёта;"
                     ' If с_Вход has several matching rows, the values from the last one read are
@@ -219,7 +219,7 @@ Partial Module L_Аналитика
                         ' Month and day are not zero-padded, so the fifth day of the third month
                         ' gives a folder ending in "_3_5". SaveAs does not create folders, so this
                         ' folder must exist by the time the save runs.
-                        NameDirectory = cdir & "\Выходные_документы\" & Year(Now()) & "_" & Month(Now()) & "_" & Day(Now())
+                        NameDirectory = cdir & "\Выходные_документы\" & Year(Now()) & "_" & Month(Now()) & "_" & DateAndTime.Day(Now())
                         ' The last 17 characters, "_Договоры_субъект", are cut off the template
                         ' name. "3_Заготовка древесины_Договоры_субъект" (38 characters) gives
                         ' "6-ОИП_Договоры_3_Заготовка древесины.xlsx". Left throws on a negative
@@ -241,7 +241,7 @@ Partial Module L_Аналитика
 
                     ' The folder named in the message is built from the clock again, at the moment
                     ' the message is shown.
-                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now()) & "_" & Month(Now()) & "_" & Day(Now()) & "\")
+                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now()) & "_" & Month(Now()) & "_" & DateAndTime.Day(Now()) & "\")
                 Else
                     MsgBox("Нет данных!!!")
                 End If

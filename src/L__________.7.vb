@@ -343,7 +343,7 @@ Partial Module L_Аналитика
                 End While
                 dr.Close()
                 If iCount <> 0 Then
-                    Dim sNewName As String = Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                    Dim sNewName As String = Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
 
                     Sql = "SELECT Словарь_СубъектовРФ.НаименованиеСубъектаРФ, с_Вход.Год, Сп_ПериодОтчёта.Наименование " _
                             & " FROM (с_Вход INNER JOIN Словарь_СубъектовРФ ON с_Вход.КодСубъектаРФ = Словарь_СубъектовРФ.КодСубъектаРФ) INNER JOIN " _
@@ -368,7 +368,7 @@ Partial Module L_Аналитика
                         xlFile = CurDir & "\Шаблоны\" & listFiles(i) & ".xlsx"
                         ' Month and day are not zero-padded. The same expression is repeated in
                         ' the final message, so change the two together.
-                        NewPath = CurDir & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                        NewPath = CurDir & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
                         ' Left drops the last 17 characters of the template name. For "6_Объемы
                         ' работ_Договоры_субъект" (31 characters) it keeps 14: "6_Объемы работ". A
                         ' name shorter than 17 characters makes Left throw ArgumentException.
@@ -448,7 +448,7 @@ Partial Module L_Аналитика
                     myExcel = Nothing
                     cnBASE.Close()
                     L_Выполнение_ПБ.Close()
-                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now) & "\")
+                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now) & "\")
                 Else
                     MsgBox("Нет данных!!!")
                 End If

@@ -114,8 +114,8 @@ Module L_Аналитика
                     reader.Close()
                     myWS.cells(1, 1).select() 'Перемещение курсора в ячейку A1
                     ' Month and day are not zero-padded in the folder name.
-                    path = path & "\Выходные_документы\" & Year(Now()) & "_" & Month(Now()) & "_" & Day(Now())
-                    Dim pathBD As String = Year(Now()) & "_" & Month(Now()) & "_" & Day(Now())
+                    path = path & "\Выходные_документы\" & Year(Now()) & "_" & Month(Now()) & "_" & DateAndTime.Day(Now())
+                    Dim pathBD As String = Year(Now()) & "_" & Month(Now()) & "_" & DateAndTime.Day(Now())
                     Dim NameFile As String = path & "\" & "6-ОИП_Договоры_8_Прекращение права пользования.xlsx"
                     ' An existing report of the same name is deleted first so SaveAs does not stop
                     ' on an overwrite prompt.
@@ -132,7 +132,7 @@ Module L_Аналитика
                     con.Close()
                     L_Выполнение_ПБ.Close()
 
-                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now()) & "_" & Month(Now()) & "_" & Day(Now()) & "\")
+                    MsgBox("Файлы сохранены в папку \Выходные_документы\" & Year(Now()) & "_" & Month(Now()) & "_" & DateAndTime.Day(Now()) & "\")
 
                 Else
 

@@ -21,7 +21,7 @@ Partial Module L_Аналитика
                 Dim nles As String = ""
                 Dim les As String = ""
                 ' Month and day are not zero-padded, so March 5 gives a folder ending _3_5.
-                Dim ddir As String = cd & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                Dim ddir As String = cd & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
                 ' Keys are right-of-use codes and values are row labels. Each entry produces one
                 ' sheet row, and key 4 also covers code 5.
                 Dim razdel As New Dictionary(Of String, String) From {{"1", "в том числе по видам права пользования: аренда "}, {"2", "постоянное (бессрочное) пользование"}, {"3", "безвозмездное пользование"}, {"4", "сервитут/публичный сервитут"}}
@@ -115,7 +115,7 @@ Partial Module L_Аналитика
                 ' prompt.
                 If Dir(old_path) <> Nothing Then Kill(old_path)
 
-                Dim today As String = Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                Dim today As String = Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
 
                 '------------------------------------------------
                 Dim objExcel As Object

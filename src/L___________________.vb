@@ -45,7 +45,7 @@ Public Sub L_СозданиеПапки_ПодПапки()
     myPath = ""
     L_СозданиеПапки()
     ' Month and day are not zero-padded, so single-digit values give one digit.
-    myDate = Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+    myDate = Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
     myPath = "\" & myDate
     myName = Dir(a & "\Выходные_документы" & myPath, FileAttribute.Directory)
     If Len(myName) = 0 Then
@@ -60,7 +60,7 @@ Public Sub L_СозданиеПапки_ПодПапки()
 End Sub
 Public Sub L_СозданиеПапки()
     Dim a As String = System.IO.Directory.GetCurrentDirectory
-    Dim myDate As String = Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+    Dim myDate As String = Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
     Dim myName As String = Dir(a & "\Выходные_документы", FileAttribute.Directory)
     Dim myOtv As Integer
     If Len(myName) = 0 Then
@@ -84,12 +84,12 @@ Public Sub Выгрузить_Excel(ByVal myName As String, ByVal mySQL As Strin
     Dim objEx As Object
     Try
         ' Deleting an existing file first means SaveAs never meets a file of the same name.
-        If Dir(catalogs & "/Выходные_документы_" & Year(Now) & "_" & Month(Now) & "_" & Day(Now) & "\" & myName & ".xls", FileAttribute.Normal) <> "" Then
-            Kill(catalogs & "/Выходные_документы_" & Year(Now) & "_" & Month(Now) & "_" & Day(Now) & "\" & myName & ".xls")
+        If Dir(catalogs & "/Выходные_документы_" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now) & "\" & myName & ".xls", FileAttribute.Normal) <> "" Then
+            Kill(catalogs & "/Выходные_документы_" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now) & "\" & myName & ".xls")
         End If
         objEx = CreateObject("Excel.Application")
         objWs = objEx.Workbooks.Add
-        objWs.SaveAs(Filename:=catalogs & "/Выходные_документы_" & Year(Now) & "_" & Month(Now) & "_" & Day(Now) & "\" & myName & ".xls")
+        objWs.SaveAs(Filename:=catalogs & "/Выходные_документы_" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now) & "\" & myName & ".xls")
         objQ = objEx.ActiveWorkbook.Sheets(1)
         ' Query results start at cell A11, leaving rows 1 to 10 free.
         With objQ.QueryTables.Add("OLEDB;Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & catalogs & "\" &
@@ -100,7 +100,7 @@ Public Sub Выгрузить_Excel(ByVal myName As String, ByVal mySQL As Strin
             .Refresh(False)
         End With
         objWs.Save()
-        MsgBox("Файл " & myName & ".xls сохранен по маршруту " & catalogs & "\" & "Выходные_документы_" & Year(Now) & "_" & Month(Now) & "_" & Day(Now))
+        MsgBox("Файл " & myName & ".xls сохранен по маршруту " & catalogs & "\" & "Выходные_документы_" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now))
         objEx.visible = True
         objQ = Nothing
         objWs = Nothing

@@ -18,7 +18,7 @@ Partial Module L_Аналитика
 
                 ' Month and day are not zero-padded, so single-digit values give one digit. The
                 ' folder itself comes from L_СозданиеПапки_ПодПапки above.
-                Dim pathNewfile As String = path & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                Dim pathNewfile As String = path & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
                 ' The old workbook is deleted so SaveAs below does not run into an existing file
                 ' of the same name.
                 If Dir(pathNewfile & "\Местоположение.xlsx") <> "" Then   'Проверяем что файла НЕТ
@@ -78,13 +78,13 @@ Partial Module L_Аналитика
                     End With
                     myWB.Save()
                     myWB.close()
-                    MsgBox("Файл Местоположение.xlsx сохранен по маршруту " & path & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now))
+                    MsgBox("Файл Местоположение.xlsx сохранен по маршруту " & path & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now))
                     myWB = Nothing
                     xlApp.quit()
                     xlApp = Nothing
                     conn.Close()
                     MsgBox("Файлы сохранены в папку " & _
-                           "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now) & "\")
+                           "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now) & "\")
                 End If
             Catch ex As Exception
                 ' Inside Catch, Err carries the exception's number. 55 is reported as the workbook
@@ -122,7 +122,7 @@ Partial Module L_Аналитика
 
                 L_СозданиеПапки_ПодПапки()
 
-                Dim pathNewfile As String = path & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now)
+                Dim pathNewfile As String = path & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
                 If Dir(pathNewfile & "\РеестрЛесопользователей.xlsx") <> "" Then   'Проверяем что файла НЕТ
                     Kill(pathNewfile & "\РеестрЛесопользователей.xlsx")
                 End If
@@ -172,7 +172,7 @@ Partial Module L_Аналитика
                 ' Unlike L_Местоположение, this message is shown even when the query returned no
                 ' rows and no file was written.
                 MsgBox("Файлы сохранены в папку " & _
-                       "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now) & "\")
+                       "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now) & "\")
 
             Catch ex As Exception
                 If Err.Number = 55 Then

@@ -125,7 +125,7 @@ Partial Module L_Аналитика
                 oRdr.Close()
 
                 If iiErr <> 0 Then
-                    put_file = (Year(Now) & "_" & Month(Now) & "_" & Day(Now))
+                    put_file = (Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now))
                     sql = "SELECT Словарь_СубъектовРФ.НаименованиеСубъектаРФ, с_Вход.Год, Сп_ПериодОтчёта.Наименование  FROM (с_Вход INNER JOIN Словарь_СубъектовРФ ON с_Вход.КодСубъектаРФ = Словарь_СубъектовРФ.КодСубъектаРФ) INNER JOIN Сп_ПериодОтчёта ON с_Вход.Период = Сп_ПериодОтчёта.КодПериодаОтчёта;"
                     oCmd = New OleDb.OleDbCommand(sql, conn)
                     oRdr = oCmd.ExecuteReader()
@@ -147,7 +147,7 @@ Partial Module L_Аналитика
                         ' Month and day are not zero-padded. The closing message builds the same
                         ' folder name again from Now, so the two agree only if the date does not
                         ' change during the run.
-                        put_file = sTekDir & "\Выходные_документы\" & (Year(Now) & "_" & Month(Now) & "_" & Day(Now))
+                        put_file = sTekDir & "\Выходные_документы\" & (Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now))
                         ' The last 17 characters of the template name are cut. The 31-character
                         ' "6_Объемы работ_Договоры_субъект" keeps its first 14, "6_Объемы работ".
                         ' A template name shorter than 17 characters makes Left throw.
@@ -246,7 +246,7 @@ Partial Module L_Аналитика
                     conn.Close()
                     L_Выполнение_ПБ.Close()
 
-                    MsgBox("Файлы сохранены в папку " & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Day(Now) & "\")
+                    MsgBox("Файлы сохранены в папку " & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now) & "\")
                 Else
                     MsgBox("Нет данных!!!")
                 End If

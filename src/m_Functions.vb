@@ -473,7 +473,7 @@ Module m_Functions
     Public Function convertDate(curDate As String) As String
         ' Builds an Access date literal in month/day/year order. A date parsed as day 5 of month 3
         ' becomes #3/5/ followed by the year. Parsing uses the current culture.
-        Return String.Format("#{0}/{1}/{2}#", Month(curDate), Day(curDate), Year(curDate))
+        Return String.Format("#{0}/{1}/{2}#", Month(curDate), DateAndTime.Day(curDate), Year(curDate))
     End Function
 
     ''' <summary>

@@ -1,0 +1,12 @@
+' TEMPORARY compile skeleton: replaced by the real frmВводПравкаДоговора parts
+Partial Class frmВводПравкаДоговора
+    Private Sub InitializeComponent()
+    End Sub
+    Public Property mode As String
+    Public Property cdLes As String
+    Public Property cdNum As String
+    Public Property cdDate As String
+    Public Property cdId_LP As String
+    Public Property frmContractsEnd As frmДоговорыПрекращенные
+    Public Property frmContracts As frmДоговоры
+End Class
