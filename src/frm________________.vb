@@ -646,7 +646,7 @@ Public Class frmЛесопользователи
         m_ЗаменаЗаблокКноп(False)
 
     End Sub
-    Private Sub dtGrid_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dtGrid_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dtGrid_Лесополь.CellContentClick
         dtGrid_Лесополь.CommitEdit(DataGridViewDataErrorContexts.Commit)
     End Sub
     Private Sub dtGrid_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dtGrid_Лесополь.CellValueChanged, dtGrid_Лесополь.CellContentClick

@@ -1,0 +1,86 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' Свежая копия папки программы (база, шаблоны, папки) для одного теста и ответы на окна,
+''' которые открывает программа.
+''' </summary>
+Public Class Среда
+    Implements IDisposable
+
+    Public ReadOnly Папка As String
+    ''' <summary>Тексты показанных окон сообщений, по порядку.</summary>
+    Public ReadOnly Сообщения As New List(Of String)
+    Private ReadOnly ответы As New Queue(Of Object)
+    Private WithEvents таймер As New Timer With {.Interval = 50}
+    Private ReadOnly прежняяПапка As String = Directory.GetCurrentDirectory()
+
+    Private Shared ReadOnly ПапкаТестов As String = Path.GetDirectoryName(New Uri(GetType(Среда).Assembly.CodeBase).LocalPath)
+    Public Shared ReadOnly ПапкаПрограммы As String =
+        Path.GetFullPath(Path.Combine(ПапкаТестов, "..", "..", "..", "..", "src", "bin", Path.GetFileName(Path.GetDirectoryName(ПапкаТестов)), "net48"))
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        Папка = Path.Combine(Path.GetTempPath(), "6oip_" & Guid.NewGuid().ToString("N"))
+        Копировать(ПапкаПрограммы, Папка)
+        Directory.SetCurrentDirectory(Папка)
+        Параметры.strBD = Path.Combine(Папка, Параметры.nameBD)
+        Параметры.file_ПовторИНН = Path.Combine(Папка, "Повтор ИНН.txt")
+        Параметры.file_ПроверкаИНН = Path.Combine(Папка, "Проверка ИНН.txt")
+        Параметры.file_ОшибокКонтроля = Path.Combine(Папка, "Ошибки.txt")
+        Параметры.fileProtocol = Path.Combine(Папка, "ПротоколЗагрузки.txt")
+        Параметры.cn.Close() : Параметры.cnn.Close()
+        Параметры.ds = New DataSet
+        Параметры.codeSub = "" : Параметры.codeLes = "" : Параметры.codeYear = "" : Параметры.codePeriod = ""
+        таймер.Start()
+    End Sub
+
+    Private Shared Sub Копировать(откуда As String, куда As String)
+        Directory.CreateDirectory(куда)
+        For Each f In Directory.GetFiles(откуда)
+            Dim ext = Path.GetExtension(f).ToLower()
+            If ext = ".mdb" OrElse ext = ".xlsx" Then File.Copy(f, Path.Combine(куда, Path.GetFileName(f)))
+        Next
+        For Each d In Directory.GetDirectories(откуда)
+            Dim имя = Path.GetFileName(d)
+            If имя = "Шаблоны" OrElse имя = "Загрузка" OrElse имя = "Выходные_документы" OrElse имя = "АрхивыДляПересылки" Then
+                Копировать(d, Path.Combine(куда, имя))
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Ответы на следующие окна: DialogResult для окна сообщения, путь — для окна выбора файла.</summary>
+    Public Sub Ответить(ParamArray ответ As Object())
+        For Each о In ответ : ответы.Enqueue(о) : Next
+    End Sub
+
+    ''' <summary>Выполняет действие, пока таймер отвечает на окна.</summary>
+    Public Sub Пока(действие As Action)
+        действие()
+        Application.DoEvents()
+    End Sub
+
+    Private Sub таймер_Tick(sender As Object, e As EventArgs) Handles таймер.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            Dim имяТипа = f.GetType().Name
+            If имяТипа = "MessageBoxForm" Then
+                Dim поле = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Сообщения.Add(CStr(поле.GetValue(f)))
+                f.DialogResult = If(ответы.Count > 0 AndAlso TypeOf ответы.Peek() Is DialogResult, CType(ответы.Dequeue(), DialogResult), DialogResult.OK)
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        таймер.Stop()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Close()
+        Next
+        Directory.SetCurrentDirectory(прежняяПапка)
+        Параметры.cn.Close() : Параметры.cnn.Close()
+        Try
+            Directory.Delete(Папка, True)
+        Catch
+        End Try
+    End Sub
+End Class
