@@ -1,7 +1,5 @@
 ' TEMPORARY compile skeleton: replaced by the real frmВводПравкаДоговора parts
 Partial Class frmВводПравкаДоговора
-    Private Sub InitializeComponent()
-    End Sub
     Public Property mode As String
     Public Property cdLes As String
     Public Property cdNum As String
