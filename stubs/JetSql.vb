@@ -381,7 +381,8 @@ Namespace Global.System.Data.OleDb
             Dim target = cn.ColumnNames("SELECT * FROM " & t(tb).Text & " LIMIT 0", Nothing)
             Dim useCols As New List(Of String), useOut As New List(Of String)
             For Each o In outNames
-                Dim m = target.FirstOrDefault(Function(x) String.Equals(x, o, StringComparison.OrdinalIgnoreCase))
+                Dim bare = Text.RegularExpressions.Regex.Replace(o, ":\d+$", "")   ' SQLite names some t.* columns "name:1"
+                Dim m = target.FirstOrDefault(Function(x) String.Equals(x, bare, StringComparison.OrdinalIgnoreCase))
                 If m IsNot Nothing AndAlso Not useCols.Contains(m) Then useCols.Add(m) : useOut.Add(o)
             Next
             Return "INSERT INTO " & t(tb).Text & " (" & String.Join(", ", useCols.Select(Function(c) "[" & c & "]")) & ") SELECT " &

@@ -78,12 +78,11 @@ Namespace Global.System.Data.OleDb
         Friend Shared Function OpenLite(file As String) As Global.Mono.Data.Sqlite.SqliteConnection
             If Not IO.File.Exists(file) Then Throw New IO.FileNotFoundException("Could not find file '" & file & "'.", file)
             JetSql.RegisterFunctions()
-            Dim b As New Global.Mono.Data.Sqlite.SqliteConnectionStringBuilder() With {.DataSource = file, .Version = 3}
-            Dim c As New Global.Mono.Data.Sqlite.SqliteConnection(b.ToString())
-            c.Open()
             ' WAL: a reader kept open on one connection does not block a writer on another.
+            Dim c As New Global.Mono.Data.Sqlite.SqliteConnection("Data Source=" & file & ";Version=3;Journal Mode=WAL")
+            c.Open()
             Using cmd = c.CreateCommand()
-                cmd.CommandText = "PRAGMA busy_timeout=10000; PRAGMA journal_mode=WAL;"
+                cmd.CommandText = "PRAGMA busy_timeout=10000;"
                 cmd.ExecuteNonQuery()
             End Using
             Return c
@@ -100,7 +99,10 @@ Namespace Global.System.Data.OleDb
             End If
         End Sub
 
+        Friend ReadOnly Readers As New List(Of OleDbDataReader)
+
         Public Sub Close()
+            For Each r In Readers.ToArray() : r.Close() : Next   ' as Jet: closing the connection ends its readers
             If Lite IsNot Nothing Then Lite.Dispose()
             Lite = Nothing : ExcelFile = Nothing
             Attached.Clear()
@@ -250,10 +252,9 @@ Namespace Global.System.Data.OleDb
             Next
         End Sub
 
-        Friend Function Prepare(ByRef sqlOut As String) As Global.Mono.Data.Sqlite.SqliteCommand
+        Friend Function Prepare() As Global.Mono.Data.Sqlite.SqliteCommand
             Dim a = Args()
             Dim sql = JetSql.Rewrite(CommandText, Connection, a)
-            sqlOut = sql
             Dim cmd = Connection.Lite.CreateCommand()
             cmd.CommandText = sql
             If Transaction IsNot Nothing Then cmd.Transaction = Transaction.Lite
@@ -262,9 +263,7 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ' Runs f on the rewritten command; an alias that Jet lets the same SELECT list reuse is inlined on demand.
-        Friend Function Run(Of T)(f As Func(Of Global.Mono.Data.Sqlite.SqliteCommand, T)) As T
-            Dim sql As String = Nothing
-            Dim cmd = Prepare(sql)
+        Friend Function Run(Of T)(cmd As Global.Mono.Data.Sqlite.SqliteCommand, f As Func(Of Global.Mono.Data.Sqlite.SqliteCommand, T)) As T
             For attempt = 1 To 10
                 Try
                     Return f(cmd)
@@ -279,12 +278,25 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Function ExecuteNonQuery() As Integer
-            Return Run(Function(c) c.ExecuteNonQuery())
+            Dim cmd = Prepare()
+            Try
+                Return Run(cmd, Function(c) c.ExecuteNonQuery())
+            Finally
+                cmd.Dispose()   ' a statement left unfinalized would keep its lock on the file
+            End Try
         End Function
 
         Public Function ExecuteReader() As OleDbDataReader
             If Connection.ExcelFile IsNot Nothing Then Return New OleDbDataReader(ExcelIsam.Read(Connection.ExcelFile, CommandText).CreateDataReader())
-            Return New OleDbDataReader(Run(Function(c) CType(c.ExecuteReader(), Common.DbDataReader)))
+            Dim cmd = Prepare()
+            Try
+                Dim r = New OleDbDataReader(Run(cmd, Function(c) CType(c.ExecuteReader(), Common.DbDataReader)), cmd, Connection)
+                Connection.Readers.Add(r)
+                Return r
+            Catch
+                cmd.Dispose()
+                Throw
+            End Try
         End Function
         Public Function ExecuteReader(behavior As CommandBehavior) As OleDbDataReader
             Return ExecuteReader()
@@ -304,8 +316,10 @@ Namespace Global.System.Data.OleDb
     Public Class OleDbDataReader
         Implements IDisposable
         Friend R As Common.DbDataReader
-        Friend Sub New(r As Common.DbDataReader)
-            Me.R = r
+        Private ReadOnly Cmd As IDisposable
+        Private ReadOnly Cn As OleDbConnection
+        Friend Sub New(r As Common.DbDataReader, Optional cmd As IDisposable = Nothing, Optional cn As OleDbConnection = Nothing)
+            Me.R = r : Me.Cmd = cmd : Me.Cn = cn
         End Sub
         Public ReadOnly Property HasRows As Boolean
             Get
@@ -363,9 +377,11 @@ Namespace Global.System.Data.OleDb
         End Function
         Public Sub Close()
             R.Close()
+            If Cmd IsNot Nothing Then Cmd.Dispose()
+            If Cn IsNot Nothing Then Cn.Readers.Remove(Me)
         End Sub
         Public Sub Dispose() Implements IDisposable.Dispose
-            R.Dispose()
+            Close()
         End Sub
 
         ' All rows into t (Jet-like column types: the declared type, else the one type the values share).
@@ -417,7 +433,7 @@ Namespace Global.System.Data.OleDb
                 t.Rows.Add(row)
             Next
             t.EndLoadData()
-            R.Close()
+            Close()
             Return rows.Count
         End Function
     End Class
