@@ -536,7 +536,7 @@ Namespace Global.System.Data.OleDb
         Inherits Global.Mono.Data.Sqlite.SqliteFunction
         Public Overrides Function Invoke(a() As Object) As Object
             If a.All(Function(x) JetSql.IsNull(x)) Then Return DBNull.Value
-            Return String.Concat(a.Select(Function(x) If(JetSql.IsNull(x), "", JetSql.Str(x))))
+            Return String.Concat(a.Select(Function(x) If(JetSql.IsNull(x), "", Convert.ToString(x))))
         End Function
     End Class
 End Namespace

@@ -346,8 +346,11 @@ Namespace Global.System.Data.OleDb
         Public Function GetValue(i As Integer) As Object
             Try
                 Return R.GetValue(i)
-            Catch ex As FormatException      ' a declared DATE/number holding other text: give the text
-                Return R.GetString(i)
+            Catch ex As FormatException      ' a declared DATE holding other text: the date it reads as, else the text
+                Dim t = R.GetString(i), d As DateTime
+                If t = "" Then Return DBNull.Value
+                If JetSql.ToDate(t, d) Then Return d
+                Return t
             End Try
         End Function
         Public Function IsDBNull(i As Integer) As Boolean
