@@ -1,7 +1,7 @@
 Partial Public Class frmВводПравкаДоговора
     Inherits System.Windows.Forms.Form
 
-    Private Sub dtGrid_6_RowPrePaint(sender As Object, e As DataGridViewRowPrePaintEventArgs)
+    Private Sub dtGrid_6_RowPrePaint(sender As Object, e As DataGridViewRowPrePaintEventArgs) Handles dtGrid_6.RowPrePaint
         Try
 
             Dim i As Integer = e.RowIndex
@@ -46,7 +46,7 @@ Partial Public Class frmВводПравкаДоговора
         End Try
     End Sub
 
-    Private Sub dtGrid_7_RowPrePaint(sender As Object, e As DataGridViewRowPrePaintEventArgs)
+    Private Sub dtGrid_7_RowPrePaint(sender As Object, e As DataGridViewRowPrePaintEventArgs) Handles dtGrid_7.RowPrePaint
         Try
             Dim i As Integer = e.RowIndex
 
@@ -62,7 +62,7 @@ Partial Public Class frmВводПравкаДоговора
         End Try
     End Sub
 
-    Private Sub dtGrid_8_RowPrePaint(sender As Object, e As DataGridViewRowPrePaintEventArgs)
+    Private Sub dtGrid_8_RowPrePaint(sender As Object, e As DataGridViewRowPrePaintEventArgs) Handles dtGrid_8.RowPrePaint
 
         Dim i As Integer = e.RowIndex
         Dim bFormType As Boolean = False
@@ -76,7 +76,7 @@ Partial Public Class frmВводПравкаДоговора
     End Sub
 
 #Region "2"
-    Private Sub dtGrid_2_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dtGrid_2_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dtGrid_2.CellValueChanged
         Dim r As Integer
         Dim sName As String = ""
         Dim iCode As Integer, iCodeSumm1 As Integer, iCodeSumm2 As Integer, iCodeSumm3 As Integer
@@ -107,7 +107,7 @@ Partial Public Class frmВводПравкаДоговора
                 ElseIf dtGrid_2.Rows(iCodeSumm2).Cells("Значение").Value.ToString <> "" And IsNumeric(dtGrid_2.Rows(iCodeSumm2).Cells("Значение").Value.ToString) Then
                     ds.Tables("Характеристика").Rows(r)("Значение") = CDbl(dtGrid_2.Rows(iCodeSumm2).Cells("Значение").Value.ToString)
                 ElseIf IsNumeric(dtGrid_2.Rows(iCodeSumm3).Cells("Значение").Value.ToString) Or IsNumeric(dtGrid_2.Rows(iCode).Cells("Значение").Value.ToString) Then
-                    ds.Tables("Характеристика").Rows(r)("Значение") = (If(dtGrid_2.Rows(iCodeSumm3).Cells("Значение").Value <> "", CDbl(dtGrid_2.Rows(iCodeSumm3).Cells("Значение").Value), 0)) + (If(dtGrid_2.Rows(iCode).Cells("Значение").Value <> "", CDbl(dtGrid_2.Rows(iCode).Cells("Значение").Value), 0))
+                    ds.Tables("Характеристика").Rows(r)("Значение") = (If(dtGrid_2.Rows(iCodeSumm3).Cells("Значение").Value.ToString <> "", CDbl(dtGrid_2.Rows(iCodeSumm3).Cells("Значение").Value), 0)) + (If(dtGrid_2.Rows(iCode).Cells("Значение").Value.ToString <> "", CDbl(dtGrid_2.Rows(iCode).Cells("Значение").Value), 0))
                 End If
                 Dim dSumm As Double = 0
                 Dim OldSumm As Double = 0

@@ -11,7 +11,7 @@ Partial Public Class frmВводПравкаДоговора
     ''' These handlers only ever set ReadOnly to True and never clear it, so a row locked once stays
     ''' locked when the checkboxes change later.
     ''' </summary>
-    Private Sub dtGrid_2_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs)
+    Private Sub dtGrid_2_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs) Handles dtGrid_2.RowPrePaint
         Try
             Dim i As Integer = e.RowIndex.ToString
             Dim doctype As Boolean = False
@@ -76,7 +76,7 @@ Partial Public Class frmВводПравкаДоговора
     End Sub
 
 #Region "rowprepaint"
-    Private Sub dtGrid_3_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs)
+    Private Sub dtGrid_3_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs) Handles dtGrid_3.RowPrePaint
         Try
             Dim i As Integer = e.RowIndex.ToString
             Dim doctype As Boolean = False
@@ -99,7 +99,7 @@ Partial Public Class frmВводПравкаДоговора
         End Try
 
     End Sub
-    Private Sub dtGrid_4_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs)
+    Private Sub dtGrid_4_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs) Handles dtGrid_4.RowPrePaint
 
         Try
             Dim IND_ROW As Integer = e.RowIndex
@@ -170,7 +170,7 @@ Partial Public Class frmВводПравкаДоговора
         End Try
     End Sub
 
-    Private Sub dtGrid_5_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs)
+    Private Sub dtGrid_5_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs) Handles dtGrid_5.RowPrePaint
 
         Try
             Dim ind_row As Integer = e.RowIndex

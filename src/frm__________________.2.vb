@@ -34,7 +34,7 @@ Partial Public Class frmВводПравкаДоговора
             Параметры.ds.Tables("Характеристика").Rows(index_Obch_Pl_Leso_Fond_)("Значение") = CDbl(dtGrid_2.Rows(index_Pl_Sel_Hoz).Cells("Значение").Value.ToString)
 
         ElseIf IsNumeric(dtGrid_2.Rows(index_Ucht_For_Sriv).Cells("Значение").Value.ToString) Or IsNumeric(dtGrid_2.Rows(index_Uhod_Ucht_For_Sriv).Cells("Значение").Value.ToString) Then
-            Параметры.ds.Tables("Характеристика").Rows(index_Obch_Pl_Leso_Fond_)("Значение") = If(dtGrid_2.Rows(index_Ucht_For_Sriv).Cells("Значение").Value <> "", CDbl(dtGrid_2.Rows(index_Ucht_For_Sriv).Cells("Значение").Value), 0) + If(dtGrid_2.Rows(index_Uhod_Ucht_For_Sriv).Cells("Значение").Value <> "", CDbl(dtGrid_2.Rows(index_Uhod_Ucht_For_Sriv).Cells("Значение").Value), 0)
+            Параметры.ds.Tables("Характеристика").Rows(index_Obch_Pl_Leso_Fond_)("Значение") = If(dtGrid_2.Rows(index_Ucht_For_Sriv).Cells("Значение").Value.ToString <> "", CDbl(dtGrid_2.Rows(index_Ucht_For_Sriv).Cells("Значение").Value), 0) + If(dtGrid_2.Rows(index_Uhod_Ucht_For_Sriv).Cells("Значение").Value.ToString <> "", CDbl(dtGrid_2.Rows(index_Uhod_Ucht_For_Sriv).Cells("Значение").Value), 0)
 
         End If
     End Sub
@@ -44,7 +44,7 @@ Partial Public Class frmВводПравкаДоговора
     ''' Сумма holds the code of the row's group row; rows sharing that code are totalled into the
     ''' group row's cell in the edited column.
     ''' </summary>
-    Private Sub dtGrid_6_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dtGrid_6_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtGrid_6.CellValueChanged
         Dim SumRows, SumRows_Item As Double
         SumRows_Item = 0
         SumRows = 0
@@ -119,7 +119,7 @@ Partial Public Class frmВводПравкаДоговора
         End If
     End Sub
 
-    Private Sub dtGrid_4_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dtGrid_4_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtGrid_4.CellValueChanged
         Try
 
 

@@ -106,7 +106,7 @@ Partial Public Class frmВводПравкаДоговора
         End Try
     End Function
 
-    Private Sub CheckBox_НеЛесные_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub CheckBox_НеЛесные_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CheckBox_НеЛесные.CheckedChanged
         Dim bCheck_ДальГа As Boolean = checkbox_ДальГа.CheckState = CheckState.Checked
         Dim controls_ As New List(Of String)
         Dim dtStructSp As New List(Of String)
