@@ -11,6 +11,47 @@ Public Class frmДобавитьСтарыйДоговор
     Dim strMain As Object
     Dim dt As DataTable
 
+    ''' <summary>
+    ''' Другие договоры того же лесопользователя в том же лесничестве, не позже текущего: столбцы
+    ''' 0 номер, 1 дата (текст), 2 код основания, 3 основание.
+    ''' </summary>
+    Private Sub frmДобавитьСтарыйДоговор_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim query As String = "SELECT D.НомерДоговора, D.ДатаДоговора, D.КодОснованияПредоставленияУчастка, S.ОснованиеПредоставленияУчастка" &
+                              " FROM Договоры AS D LEFT JOIN Сп_ОснованиеПредоставленияУчастка AS S ON D.КодОснованияПредоставленияУчастка = S.КодОснованияПредоставленияУчастка" &
+                              " WHERE D.КодСубъектаРФ=? AND D.КодЛесничества=? AND D.Id_LP=? AND D.НомерДоговора<>? AND D.ДатаДоговора<=? ORDER BY D.ДатаДоговора DESC;"
+        Try
+            Dim dtBD As New DataTable
+            Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
+                cn.Open()
+                Using da As New OleDbDataAdapter(query, cn)
+                    da.SelectCommand.Parameters.AddWithValue("?", "" & codeSub)
+                    da.SelectCommand.Parameters.AddWithValue("?", "" & cLesDog)
+                    da.SelectCommand.Parameters.AddWithValue("?", "" & Id_LP)
+                    da.SelectCommand.Parameters.AddWithValue("?", "" & numDog)
+                    da.SelectCommand.Parameters.Add("?", OleDbType.Date).Value = CDate(dateDog).Date
+                    da.Fill(dtBD)
+                End Using
+            End Using
+            dt = New DataTable("СтарыеДоговоры")
+            For Each col As String In {"НомерДоговора", "ДатаДоговора", "КодОснованияПредоставленияУчастка", "ОснованиеПредоставленияУчастка"}
+                dt.Columns.Add(col, GetType(String))
+            Next
+            For Each rw As DataRow In dtBD.Rows
+                dt.Rows.Add(rw(0).ToString, IIf(IsDBNull(rw(1)), "", Format(CDate(rw(1)), "dd.MM.yyyy")), rw(2).ToString, rw(3).ToString)
+            Next
+            cmbox_OldContracts.DisplayMember = "НомерДоговора"
+            cmbox_OldContracts.DataSource = dt
+            err = dt.Rows.Count = 0
+            If err Then
+                MsgBox("У лесопользователя нет других договоров в этом лесничестве!", MsgBoxStyle.Information, "Отмена")
+                Me.Close()
+            End If
+        Catch ex As Exception
+            err = True
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибка при выборе договоров")
+        End Try
+    End Sub
+
     Private Sub cmbox_OldContracts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbox_OldContracts.SelectedIndexChanged
         If DirectCast(sender, ComboBox).Items.Count > 0 Then
             ' Items are indexed by column position: 0 number, 1 date, 2 basis key, 3 basis text
