@@ -196,13 +196,24 @@ Partial Public Class frmВводПравкаДоговора
         If ds.Tables.Contains(dt.TableName) Then ds.Tables.Remove(dt.TableName)
         ds.Tables.Add(dt)
 
-        Dim grid As DataGridView = m_ГридРаздела(i)
-        grid.DataSource = dt
+        m_ГридРаздела(i).DataSource = dt
+        m_НастроитьКолонки(m_ГридРаздела(i))
+    End Sub
+
+    '--- Колонки грида раздела: без сортировки, правятся только значения, служебные скрыты ---
+    Private Sub m_НастроитьКолонки(grid As DataGridView)
         For Each col As DataGridViewColumn In grid.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             col.ReadOnly = Not listCol_Tble.ContainsKey(col.Name)
             If listHiddenColumns.Contains(col.Name) Then col.Visible = False
         Next
+    End Sub
+
+    ' Грид на ещё не показанной вкладке создаёт колонки позже, при привязке
+    Private Sub dtGrid_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles dtGrid_2.DataBindingComplete,
+        dtGrid_3.DataBindingComplete, dtGrid_4.DataBindingComplete, dtGrid_5.DataBindingComplete, dtGrid_6.DataBindingComplete,
+        dtGrid_7.DataBindingComplete, dtGrid_8.DataBindingComplete
+        m_НастроитьКолонки(sender)
     End Sub
 
     '--- Строка договора из БД ---
