@@ -7,6 +7,7 @@ Namespace Global.ADODB
     End Class
     Public Class Recordset
         Public RecordCount As Integer
+        Friend ReadOnly Property Table As New DataTable
         Public Sub Open(sql As Object, cn As Object) : End Sub
         Public Sub Close() : End Sub
     End Class
