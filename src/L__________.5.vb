@@ -20,7 +20,7 @@ Partial Module L_Аналитика
                 Call L_АктВыполненияРабот.L_СозданиеПапки_ПодПапки()
 
                 Dim NameFileEXEL As String = dir + "\Шаблоны\1_Общие сведения_СВОД_субъект.xlsx"
-                If Dir(NameFileEXEL) = "" Then
+                If FileSystem.Dir(NameFileEXEL) = "" Then
                     MsgBox("В текущей директории не найден файл шаблона 1_Общие сведения_СВОД_субъект.xlsx")
                     Exit Sub
                 End If
@@ -63,7 +63,7 @@ Partial Module L_Аналитика
                         NameFormOut = dirLesPdf & "\6-ОИП_пуб_серв_1_ОбщиеСведения.xlsx"
                     End If
                     ' Any earlier report at the same path is deleted before the new one is saved.
-                    If Dir(NameFormOut) <> "" Then
+                    If FileSystem.Dir(NameFormOut) <> "" Then
                         ' Удаляем файл 
                         Kill(NameFormOut)
                     End If
