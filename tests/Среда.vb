@@ -35,6 +35,21 @@ Public Class Среда
         таймер.Start()
     End Sub
 
+    ''' <summary>Договоры, лесопользователь и настройки из Данные.sql — в базу этой копии.</summary>
+    Public Sub Данные()
+        Выполнить(File.ReadAllText(Path.Combine(ПапкаТестов, "Данные.sql")))
+    End Sub
+
+    ''' <summary>Запрос к базе этой копии мимо программы; первое значение первой строки.</summary>
+    Public Function Выполнить(sql As String) As Object
+        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Параметры.strBD)
+            cn.Open()
+            Using cmd As New Mono.Data.Sqlite.SqliteCommand(sql, cn)
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
     Private Shared Sub Копировать(откуда As String, куда As String)
         Directory.CreateDirectory(куда)
         For Each f In Directory.GetFiles(откуда)
