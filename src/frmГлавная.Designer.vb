@@ -280,7 +280,7 @@ Partial Class frmГлавная
         Me.Panel_3_Сервис.Enabled = False
         Me.Panel_3_Сервис.Location = New System.Drawing.Point(12, 358)
         Me.Panel_3_Сервис.Name = "Panel_3_Сервис"
-        Me.Panel_3_Сервис.Size = New System.Drawing.Size(438, 126)
+        Me.Panel_3_Сервис.Size = New System.Drawing.Size(438, 160)
         Me.Panel_3_Сервис.TabIndex = 19
         Me.Panel_3_Сервис.TabStop = False
         Me.Panel_3_Сервис.Text = "Сервис"
@@ -325,16 +325,16 @@ Partial Class frmГлавная
         '
         Me.btn_УдалитьДогБезЛП.Location = New System.Drawing.Point(10, 88)
         Me.btn_УдалитьДогБезЛП.Name = "btn_УдалитьДогБезЛП"
-        Me.btn_УдалитьДогБезЛП.Size = New System.Drawing.Size(205, 28)
+        Me.btn_УдалитьДогБезЛП.Size = New System.Drawing.Size(418, 28)
         Me.btn_УдалитьДогБезЛП.TabIndex = 24
         Me.btn_УдалитьДогБезЛП.Text = "Удалить договоры без лесопользователя"
         Me.btn_УдалитьДогБезЛП.UseVisualStyleBackColor = True
         '
         'btn_УдалитьВсеДанные
         '
-        Me.btn_УдалитьВсеДанные.Location = New System.Drawing.Point(223, 88)
+        Me.btn_УдалитьВсеДанные.Location = New System.Drawing.Point(10, 122)
         Me.btn_УдалитьВсеДанные.Name = "btn_УдалитьВсеДанные"
-        Me.btn_УдалитьВсеДанные.Size = New System.Drawing.Size(205, 28)
+        Me.btn_УдалитьВсеДанные.Size = New System.Drawing.Size(418, 28)
         Me.btn_УдалитьВсеДанные.TabIndex = 25
         Me.btn_УдалитьВсеДанные.Text = "Удалить все договоры и лесопользователей"
         Me.btn_УдалитьВсеДанные.UseVisualStyleBackColor = True
