@@ -142,7 +142,7 @@ Partial Class frmГлавная
         Me.panel_0_Год.Enabled = False
         Me.panel_0_Год.Location = New System.Drawing.Point(12, 142)
         Me.panel_0_Год.Name = "panel_0_Год"
-        Me.panel_0_Год.Size = New System.Drawing.Size(215, 62)
+        Me.panel_0_Год.Size = New System.Drawing.Size(175, 62)
         Me.panel_0_Год.TabIndex = 6
         Me.panel_0_Год.TabStop = False
         Me.panel_0_Год.Text = "Отчётный год"
@@ -153,15 +153,15 @@ Partial Class frmГлавная
         Me.cmbox_ГодR.FormattingEnabled = True
         Me.cmbox_ГодR.Location = New System.Drawing.Point(10, 26)
         Me.cmbox_ГодR.Name = "cmbox_ГодR"
-        Me.cmbox_ГодR.Size = New System.Drawing.Size(100, 21)
+        Me.cmbox_ГодR.Size = New System.Drawing.Size(65, 21)
         Me.cmbox_ГодR.TabIndex = 7
         '
         'btn_Год
         '
         Me.btn_Год.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.btn_Год.Location = New System.Drawing.Point(116, 23)
+        Me.btn_Год.Location = New System.Drawing.Point(81, 23)
         Me.btn_Год.Name = "btn_Год"
-        Me.btn_Год.Size = New System.Drawing.Size(90, 27)
+        Me.btn_Год.Size = New System.Drawing.Size(88, 27)
         Me.btn_Год.TabIndex = 8
         Me.btn_Год.Text = "Подтвердить"
         Me.btn_Год.UseVisualStyleBackColor = True
@@ -171,9 +171,9 @@ Partial Class frmГлавная
         Me.panel_0_Период.Controls.Add(Me.cmbox_ПериодR)
         Me.panel_0_Период.Controls.Add(Me.btn_Период)
         Me.panel_0_Период.Enabled = False
-        Me.panel_0_Период.Location = New System.Drawing.Point(235, 142)
+        Me.panel_0_Период.Location = New System.Drawing.Point(195, 142)
         Me.panel_0_Период.Name = "panel_0_Период"
-        Me.panel_0_Период.Size = New System.Drawing.Size(215, 62)
+        Me.panel_0_Период.Size = New System.Drawing.Size(255, 62)
         Me.panel_0_Период.TabIndex = 9
         Me.panel_0_Период.TabStop = False
         Me.panel_0_Период.Text = "Отчётный период"
@@ -184,15 +184,15 @@ Partial Class frmГлавная
         Me.cmbox_ПериодR.FormattingEnabled = True
         Me.cmbox_ПериодR.Location = New System.Drawing.Point(10, 26)
         Me.cmbox_ПериодR.Name = "cmbox_ПериодR"
-        Me.cmbox_ПериодR.Size = New System.Drawing.Size(100, 21)
+        Me.cmbox_ПериодR.Size = New System.Drawing.Size(145, 21)
         Me.cmbox_ПериодR.TabIndex = 10
         '
         'btn_Период
         '
         Me.btn_Период.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.btn_Период.Location = New System.Drawing.Point(116, 23)
+        Me.btn_Период.Location = New System.Drawing.Point(161, 23)
         Me.btn_Период.Name = "btn_Период"
-        Me.btn_Период.Size = New System.Drawing.Size(90, 27)
+        Me.btn_Период.Size = New System.Drawing.Size(88, 27)
         Me.btn_Период.TabIndex = 11
         Me.btn_Период.Text = "Подтвердить"
         Me.btn_Период.UseVisualStyleBackColor = True
