@@ -64,15 +64,28 @@ Public Class Среда
         Next
     End Sub
 
+    ''' <summary>Главная форма — экземпляр по умолчанию, как её создаёт программа при запуске.</summary>
+    Public Function Главная() As frmГлавная
+        Dim f = Pr_6BRIDEMEX_tmp.My.MyProject.Forms.frmГлавная
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>Нажатие кнопки с обработкой окон, которые она открывает.</summary>
+    Public Sub Нажать(кнопка As Button)
+        кнопка.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Открытая форма данного типа (или Nothing).</summary>
+    Public Function Открытая(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+    End Function
+
     ''' <summary>Ответы на следующие окна: DialogResult для окна сообщения, путь — для окна выбора файла.</summary>
     Public Sub Ответить(ParamArray ответ As Object())
         For Each о In ответ : ответы.Enqueue(о) : Next
-    End Sub
-
-    ''' <summary>Выполняет действие, пока таймер отвечает на окна.</summary>
-    Public Sub Пока(действие As Action)
-        действие()
-        Application.DoEvents()
     End Sub
 
     Private Sub таймер_Tick(sender As Object, e As EventArgs) Handles таймер.Tick
