@@ -95,6 +95,12 @@ Public Class Среда
                 Dim поле = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Сообщения.Add(CStr(поле.GetValue(f)))
                 f.DialogResult = If(ответы.Count > 0 AndAlso TypeOf ответы.Peek() Is DialogResult, CType(ответы.Dequeue(), DialogResult), DialogResult.OK)
+            ElseIf имяТипа = "DialogForm" AndAlso ответы.Count > 0 AndAlso TypeOf ответы.Peek() Is String Then
+                ' Окно выбора файла Mono: имя файла в его поле и кнопка «Открыть».
+                Dim флаги = BindingFlags.NonPublic Or BindingFlags.Instance
+                Dim окно = f.GetType().GetField("owner", флаги).GetValue(f)
+                CType(GetType(FileDialog).GetField("fileNameComboBox", флаги).GetValue(окно), ComboBox).Text = CStr(ответы.Dequeue())
+                CType(GetType(FileDialog).GetField("openSaveButton", флаги).GetValue(окно), Button).PerformClick()
             End If
         Next
     End Sub
