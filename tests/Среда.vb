@@ -106,10 +106,11 @@ Public Class Среда
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        таймер.Stop()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+        ' Последняя открытая — первой, как закрывал бы пользователь; окна при закрытии ещё получают ответ.
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
             f.Close()
         Next
+        таймер.Stop()
         Directory.SetCurrentDirectory(прежняяПапка)
         Параметры.cn.Close() : Параметры.cnn.Close()
         Try
