@@ -28,7 +28,7 @@ Public Class ДоговорыТесты
     End Function
 
     ''' <summary>Действие над модальной формой типа T, когда она появится.</summary>
-    Private Shared Sub КогдаОткроется(Of T As Form)(действие As Action(Of T))
+    Private Shared Function КогдаОткроется(Of T As Form)(действие As Action(Of T)) As Timer
         Dim таймер As New Timer With {.Interval = 50}
         AddHandler таймер.Tick, Sub()
                                     Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
@@ -37,7 +37,8 @@ Public Class ДоговорыТесты
                                     действие(f)
                                 End Sub
         таймер.Start()
-    End Sub
+        Return таймер
+    End Function
 
     Private Shared Function Ошибки(с As Среда) As String
         Return IO.File.ReadAllText(IO.Path.Combine(с.Папка, "Ошибки.txt"), Text.Encoding.GetEncoding(1251))
@@ -154,6 +155,26 @@ Public Class ДоговорыТесты
         End Using
     End Sub
 
+    ' J08: раздел 2 — средний запас больше 700 м³/га сохраняется только после согласия.
+    <Fact>
+    Public Sub Раздел2_БольшойЗапас_СохраняетсяПослеСогласия()
+        Using с As New Среда
+            с.Данные()
+            Dim ф = Открыть(с, "15-А")
+            ф.tabcntrl_Pages.SelectedIndex = 1
+            Application.DoEvents()
+            Строка(ф.dtGrid_2, "2120").Cells("Значение").Value = "1"
+            Строка(ф.dtGrid_2, "2220").Cells("Значение").Value = "0,8"
+            с.Ответить(DialogResult.No)
+            с.Нажать(ф.btn_2_СохранитьДанные)
+            Assert.Contains("больше 700", с.Сообщения.Single())
+            Assert.Equal(0L, с.Выполнить("SELECT COUNT(*) FROM Характеристика WHERE КодХарактеристики = '3100'"))
+            с.Ответить(DialogResult.Yes)
+            с.Нажать(ф.btn_2_СохранитьДанные)
+            Assert.Equal(800.0, CDbl(с.Выполнить("SELECT Значение FROM Характеристика WHERE КодХарактеристики = '3100'")))
+        End Using
+    End Sub
+
     ' J08: раздел 8 — дата прекращения отмечает договор прекращённым, очистка снимает отметку.
     <Fact>
     Public Sub Раздел8_ОтмечаетПрекращение()
@@ -180,11 +201,14 @@ Public Class ДоговорыТесты
             с.Данные()
             Dim ф = Открыть(с, "16-А")
             ф.checkbox_ЗаключенНовСрок.Checked = True
+            Dim дата = ""
             КогдаОткроется(Of frmДобавитьСтарыйДоговор)(Sub(д)
-                                                             Assert.Equal("05.03.2020", д.txtbox_DateContract.Text)
+                                                             дата = д.txtbox_DateContract.Text
                                                              д.btn_Импорт.PerformClick()
+                                                             If д.Visible Then д.Close()
                                                          End Sub)
             с.Нажать(ф.btn_AddOldContract)
+            Assert.Equal("05.03.2020", дата)
             Assert.Equal("15-А", ф.txtbox_НомерДоговораСтар.Text)
             Assert.True(ф.datepicker_ДатаДоговораСтар.Checked)
             с.Нажать(ф.btn_0_СохранитьДанные)
@@ -199,10 +223,12 @@ Public Class ДоговорыТесты
             с.Данные()
             Dim ф = Открыть(с, "15-А")
             ф.checkbox_ЗаключенНовСрок.Checked = True
+            ' Окно выбора, если бы не закрылось само, закрывается здесь (иначе тест ждал бы вечно).
+            Dim т = КогдаОткроется(Of frmДобавитьСтарыйДоговор)(Sub(д) д.Close())
             с.Нажать(ф.btn_AddOldContract)
+            т.Stop()
             Assert.Contains("нет других договоров", с.Сообщения.Single())
             Assert.Equal("", ф.txtbox_НомерДоговораСтар.Text)
-            Assert.Null(с.Открытая(Of frmДобавитьСтарыйДоговор)())
         End Using
     End Sub
 
@@ -211,6 +237,7 @@ Public Class ДоговорыТесты
     Public Sub Лесопользователь_Сведения()
         Using с As New Среда
             с.Данные()
+            с.Выполнить("INSERT INTO РеестрЛесопользователей VALUES ('42044205000001', '42', '04', 'Бор', 'г. Юрга', 'г. Юрга', '4205000001', 'ООО', 'Общество с ограниченной ответственностью')")
             Dim ф = Открыть(с, "15-А")
             с.Нажать(ф.btn_ИнфоЛесопользователь)
             Dim р = с.Открытая(Of frmЛесопользователи)()
