@@ -168,6 +168,33 @@ Public Class ГлавнаяТесты
         End Using
     End Sub
 
+    ' J35: словари субъектов и лесничеств заменяются листами выбранного .xls, списки формы — следом.
+    <Fact>
+    Public Sub ОбновитьСловари_ИзФайлаXls()
+        Using с As New Среда
+            с.Данные()
+            Dim файл = IO.Path.Combine(с.Папка, "Словари.xls")
+            Dim книга As New NPOI.HSSF.UserModel.HSSFWorkbook
+            For Each лист In {({"Словарь_СубъектовРФ", "КодСубъектаРФ", "НаименованиеСубъектаРФ"}, {"42", "Кузбасс"}),
+                              ({"Словарь_Лесничеств", "КодСубъектаРФ", "КодЛесничества", "НаименованиеЛесничества"}, {"42", "04", "Новое лесничество"})}
+                Dim ws = книга.CreateSheet(лист.Item1(0))
+                Dim заголовок = ws.CreateRow(0), строка = ws.CreateRow(1)
+                For i = 1 To лист.Item1.Length - 1
+                    заголовок.CreateCell(i - 1).SetCellValue(лист.Item1(i))
+                    строка.CreateCell(i - 1).SetCellValue(лист.Item2(i - 1))
+                Next
+            Next
+            Using fs = IO.File.Create(файл) : книга.Write(fs) : End Using
+            Dim f = с.Главная()
+            с.Ответить(файл)
+            с.Нажать(f.btn_ОбновитьСловари)
+            Assert.Equal("Кузбасс", с.Выполнить("SELECT group_concat(НаименованиеСубъектаРФ) FROM Словарь_СубъектовРФ"))
+            Assert.Equal("Новое лесничество", с.Выполнить("SELECT group_concat(НаименованиеЛесничества) FROM Словарь_Лесничеств"))
+            Assert.Equal("Словари.xls", с.Выполнить("SELECT Имя_Файла FROM с_Журнал_Загрузки_Словарей"))
+            Assert.Equal("Кузбасс", f.cmbox_Субъект.Text)
+        End Using
+    End Sub
+
     ' J36: перечень видов использования пересчитывается по разделам договора.
     <Fact>
     Public Sub ОбновитьВидыИспользования()
