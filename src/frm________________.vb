@@ -358,7 +358,7 @@ Public Class frmЛесопользователи
                     oleCmd.ExecuteNonQuery()
 
                     ''' Delete row in table
-                    dtGrid_Лесополь.Rows.Remove(dtGrid_Лесополь.Rows(idxSelectRow))
+                    bsGrid.RemoveAt(idxSelectRow)
                     ' The same index now points at the next row. Nothing is selected when the last
                     ' row was deleted.
                     If dtGrid_Лесополь.Rows.Count <> 0 And idxSelectRow < dtGrid_Лесополь.Rows.Count Then dtGrid_Лесополь.Rows(idxSelectRow).Selected = True

@@ -107,7 +107,8 @@ Public Class Среда
 
     Public Sub Dispose() Implements IDisposable.Dispose
         таймер.Stop()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+        ' Последние открытые — первыми: закрываясь, они показывают главную форму, а не создают новую.
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
             f.Close()
         Next
         Directory.SetCurrentDirectory(прежняяПапка)

@@ -1,0 +1,50 @@
+''' <summary>Задание J17: статистика договоров по лесничествам и видам права пользования.</summary>
+Public Class СтатистикаТесты
+
+    Private Shared Function Открыть(с As Среда) As frmСтатистика
+        Dim г = с.Главная()
+        с.Нажать(г.btn_Статистика)
+        Return с.Открытая(Of frmСтатистика)()
+    End Function
+
+    ' J17: строка по субъекту первой, затем лесничество организации; число и площадь по виду права.
+    <Fact>
+    Public Sub Статистика_ПоЛесничествуОрганизации()
+        Using с As New Среда
+            с.Данные()
+            с.Выполнить("UPDATE Договоры SET КодВидПраваПользования = '4' WHERE НомерДоговора = '16-А'")
+            Dim f = Открыть(с)
+            Assert.Empty(с.Сообщения)
+            Dim строки = f.dtGrid.Rows.Cast(Of DataGridViewRow).ToList()
+            Assert.Equal(2, строки.Count)
+            Assert.Equal("ПО СУБЪЕКТУ", строки(0).Cells("НаименованиеЛесничества").Value)
+            Assert.Equal("Кемеровское лесничество", строки(1).Cells("НаименованиеЛесничества").Value)
+            For Each r In строки
+                Assert.Equal(1, CInt(r.Cells("cntАренда").Value))
+                Assert.Equal(120.5, CDbl(r.Cells("sqrlАренда").Value))
+                Assert.Equal(1, CInt(r.Cells("cntС").Value))
+                Assert.Equal(30.0, CDbl(r.Cells("sqrlС").Value))
+                Assert.Equal(DBNull.Value, r.Cells("cntБП").Value)
+            Next
+            с.Нажать(f.btn_Close)
+            Assert.True(Pr_6BRIDEMEX_tmp.My.MyProject.Forms.frmГлавная.Visible)
+        End Using
+    End Sub
+
+    ' J17 (правило): для всех лесничеств («*») — все лесничества субъекта, без условия на лесничество.
+    <Fact>
+    Public Sub Статистика_ВсеЛесничества()
+        Using с As New Среда
+            с.Данные()
+            с.Выполнить("UPDATE с_Вход SET КодЛесничества = '*'; UPDATE Договоры SET КодЛесничества = '03' WHERE НомерДоговора = '16-А'")
+            Dim f = Открыть(с)
+            Assert.Empty(с.Сообщения)
+            Dim строки = f.dtGrid.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells("НаименованиеЛесничества").Value))
+            Assert.Contains("Анжерское лесничество", строки.Keys)
+            Assert.Equal(2, CInt(строки("ПО СУБЪЕКТУ").Cells("cntАренда").Value))
+            Assert.Equal(1, CInt(строки("Гурьевское лесничество").Cells("cntАренда").Value))
+            Assert.Equal(30.0, CDbl(строки("Гурьевское лесничество").Cells("sqrlАренда").Value))
+            Assert.Equal(1, CInt(строки("Кемеровское лесничество").Cells("cntАренда").Value))
+        End Using
+    End Sub
+End Class
