@@ -334,12 +334,13 @@ Namespace Global.System.Data.OleDb
         Public Function Read() As Boolean
             Return R.Read()
         End Function
+        ' SQLite names a column that a parenthesized join repeats "name:1"; Jet gives the plain name.
         Public Function GetName(i As Integer) As String
-            Return R.GetName(i)
+            Return Text.RegularExpressions.Regex.Replace(R.GetName(i), ":\d+$", "")
         End Function
         Public Function GetOrdinal(name As String) As Integer
             For i = 0 To R.FieldCount - 1
-                If String.Equals(R.GetName(i), name, StringComparison.OrdinalIgnoreCase) Then Return i
+                If String.Equals(GetName(i), name, StringComparison.OrdinalIgnoreCase) Then Return i
             Next
             Return R.GetOrdinal(name)
         End Function
@@ -398,7 +399,7 @@ Namespace Global.System.Data.OleDb
             End While
             Dim cols(n - 1) As DataColumn
             For i = 0 To n - 1
-                Dim name = R.GetName(i)
+                Dim name = GetName(i)
                 If String.IsNullOrEmpty(name) Then name = "Expr" & (1000 + i)
                 Dim col = t.Columns(name)
                 If col Is Nothing OrElse cols.Contains(col) Then
