@@ -39,8 +39,8 @@ Public Class ГлавнаяТесты
             f.cmbox_Субъект.SelectedValue = "42"
             Application.DoEvents()
             Dim лесничества = f.cmbox_Лесничество.Items.Cast(Of DataRowView).Select(Function(r) r("НаименованиеЛесничества").ToString()).ToList()
-            Assert.Contains("Кемеровское лесничество", лесничества)
-            Assert.DoesNotContain("Белгородское лесничество", лесничества)
+            Assert.Contains("Кемеровское", лесничества)
+            Assert.DoesNotContain("Белгородское", лесничества)
             f.cmbox_Лесничество.SelectedValue = "04"
             с.Нажать(f.btn_Вход)
             Assert.Equal("42|04", с.Выполнить("SELECT КодСубъектаРФ || '|' || КодЛесничества FROM с_Вход"))

@@ -20,7 +20,7 @@ Public Class ЛесопользователиТесты
             Assert.NotNull(f)
             Assert.False(Pr_6BRIDEMEX_tmp.My.MyProject.Forms.frmГлавная.Visible)
             Assert.Equal(1, f.dtGrid_Лесополь.Rows.Count)
-            Assert.Equal("Кемеровское лесничество", f.dtGrid_Лесополь.Rows(0).Cells("НаименованиеЛесничества").Value)
+            Assert.Equal("Кемеровское", f.dtGrid_Лесополь.Rows(0).Cells("НаименованиеЛесничества").Value)
             Assert.Equal("4205001235", f.dtGrid_Лесополь.Rows(0).Cells("ИНН").Value)
             Assert.False(f.btn_ЗаменаЛесп.Enabled)
             с.Нажать(f.btn_Close)

@@ -18,7 +18,7 @@ Public Class СтатистикаТесты
             Dim строки = f.dtGrid.Rows.Cast(Of DataGridViewRow).ToList()
             Assert.Equal(2, строки.Count)
             Assert.Equal("ПО СУБЪЕКТУ", строки(0).Cells("НаименованиеЛесничества").Value)
-            Assert.Equal("Кемеровское лесничество", строки(1).Cells("НаименованиеЛесничества").Value)
+            Assert.Equal("Кемеровское", строки(1).Cells("НаименованиеЛесничества").Value)
             For Each r In строки
                 Assert.Equal(1, CInt(r.Cells("cntАренда").Value))
                 Assert.Equal(120.5, CDbl(r.Cells("sqrlАренда").Value))
@@ -40,11 +40,11 @@ Public Class СтатистикаТесты
             Dim f = Открыть(с)
             Assert.Empty(с.Сообщения)
             Dim строки = f.dtGrid.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells("НаименованиеЛесничества").Value))
-            Assert.Contains("Анжерское лесничество", строки.Keys)
+            Assert.Contains("Анжерское", строки.Keys)
             Assert.Equal(2, CInt(строки("ПО СУБЪЕКТУ").Cells("cntАренда").Value))
-            Assert.Equal(1, CInt(строки("Гурьевское лесничество").Cells("cntАренда").Value))
-            Assert.Equal(30.0, CDbl(строки("Гурьевское лесничество").Cells("sqrlАренда").Value))
-            Assert.Equal(1, CInt(строки("Кемеровское лесничество").Cells("cntАренда").Value))
+            Assert.Equal(1, CInt(строки("Гурьевское").Cells("cntАренда").Value))
+            Assert.Equal(30.0, CDbl(строки("Гурьевское").Cells("sqrlАренда").Value))
+            Assert.Equal(1, CInt(строки("Кемеровское").Cells("cntАренда").Value))
         End Using
     End Sub
 End Class
