@@ -173,6 +173,9 @@ Public Class frmДоговоры
             If indexRow < dtGrid.Rows.Count Then
                 ' Переместить строку в начало грида
                 dtGrid.FirstDisplayedScrollingRowIndex = indexRow
+                ' Сделать строку текущей: иначе после обновления остаётся выделенной и первая строка,
+                ' а L_Договор берёт SelectedRows(0)
+                dtGrid.CurrentCell = dtGrid.Rows(indexRow).Cells("НомерДоговора")
                 ' Выделить строку
                 dtGrid.Rows(indexRow).Selected = True
             Else
