@@ -334,7 +334,7 @@ Namespace Global.System.Data.OleDb
         Public Function Read() As Boolean
             Return R.Read()
         End Function
-        ' SQLite names a column repeated inside a parenthesised join "name:1"; Jet gives the field name.
+        ' SQLite names a column that a parenthesized join repeats "name:1"; Jet gives the plain name.
         Public Function GetName(i As Integer) As String
             Return Text.RegularExpressions.Regex.Replace(R.GetName(i), ":\d+$", "")
         End Function

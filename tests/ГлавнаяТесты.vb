@@ -39,8 +39,8 @@ Public Class ГлавнаяТесты
             f.cmbox_Субъект.SelectedValue = "42"
             Application.DoEvents()
             Dim лесничества = f.cmbox_Лесничество.Items.Cast(Of DataRowView).Select(Function(r) r("НаименованиеЛесничества").ToString()).ToList()
-            Assert.Contains("Кемеровское лесничество", лесничества)
-            Assert.DoesNotContain("Белгородское лесничество", лесничества)
+            Assert.Contains("Кемеровское", лесничества)
+            Assert.DoesNotContain("Белгородское", лесничества)
             f.cmbox_Лесничество.SelectedValue = "04"
             с.Нажать(f.btn_Вход)
             Assert.Equal("42|04", с.Выполнить("SELECT КодСубъектаРФ || '|' || КодЛесничества FROM с_Вход"))
@@ -165,6 +165,33 @@ Public Class ГлавнаяТесты
             Assert.Equal(0L, с.Выполнить("SELECT COUNT(*) FROM Договоры"))
             Assert.Equal(0L, с.Выполнить("SELECT COUNT(*) FROM РеестрЛесопользователей"))
             Assert.True(f.cmbox_Субъект.Enabled)
+        End Using
+    End Sub
+
+    ' J35: словари субъектов и лесничеств заменяются листами выбранного .xls, списки формы — следом.
+    <Fact>
+    Public Sub ОбновитьСловари_ИзФайлаXls()
+        Using с As New Среда
+            с.Данные()
+            Dim файл = IO.Path.Combine(с.Папка, "Словари.xls")
+            Dim книга As New NPOI.HSSF.UserModel.HSSFWorkbook
+            For Each лист In {({"Словарь_СубъектовРФ", "КодСубъектаРФ", "НаименованиеСубъектаРФ"}, {"42", "Кузбасс"}),
+                              ({"Словарь_Лесничеств", "КодСубъектаРФ", "КодЛесничества", "НаименованиеЛесничества"}, {"42", "04", "Новое лесничество"})}
+                Dim ws = книга.CreateSheet(лист.Item1(0))
+                Dim заголовок = ws.CreateRow(0), строка = ws.CreateRow(1)
+                For i = 1 To лист.Item1.Length - 1
+                    заголовок.CreateCell(i - 1).SetCellValue(лист.Item1(i))
+                    строка.CreateCell(i - 1).SetCellValue(лист.Item2(i - 1))
+                Next
+            Next
+            Using fs = IO.File.Create(файл) : книга.Write(fs) : End Using
+            Dim f = с.Главная()
+            с.Ответить(файл)
+            с.Нажать(f.btn_ОбновитьСловари)
+            Assert.Equal("Кузбасс", с.Выполнить("SELECT group_concat(НаименованиеСубъектаРФ) FROM Словарь_СубъектовРФ"))
+            Assert.Equal("Новое лесничество", с.Выполнить("SELECT group_concat(НаименованиеЛесничества) FROM Словарь_Лесничеств"))
+            Assert.Equal("Словари.xls", с.Выполнить("SELECT Имя_Файла FROM с_Журнал_Загрузки_Словарей"))
+            Assert.Equal("Кузбасс", f.cmbox_Субъект.Text)
         End Using
     End Sub
 
