@@ -112,9 +112,6 @@ Namespace Global.System.Data.OleDb
             Close()
         End Sub
 
-        Public Function BeginTransaction() As OleDbTransaction
-            Return New OleDbTransaction(Me, Lite.BeginTransaction())
-        End Function
         Public Function BeginTransaction(isolationLevel As IsolationLevel) As OleDbTransaction
             Return New OleDbTransaction(Me, Lite.BeginTransaction(isolationLevel))
         End Function
@@ -298,9 +295,6 @@ Namespace Global.System.Data.OleDb
                 Throw
             End Try
         End Function
-        Public Function ExecuteReader(behavior As CommandBehavior) As OleDbDataReader
-            Return ExecuteReader()
-        End Function
 
         Public Function ExecuteScalar() As Object
             Using r = ExecuteReader()
@@ -324,11 +318,6 @@ Namespace Global.System.Data.OleDb
         Public ReadOnly Property HasRows As Boolean
             Get
                 Return R.HasRows
-            End Get
-        End Property
-        Public ReadOnly Property FieldCount As Integer
-            Get
-                Return R.FieldCount
             End Get
         End Property
         Public Function Read() As Boolean
@@ -367,18 +356,6 @@ Namespace Global.System.Data.OleDb
                 Return GetValue(GetOrdinal(name))
             End Get
         End Property
-        Public Function GetString(i As Integer) As String
-            Return CStr(GetValue(i))
-        End Function
-        Public Function GetInt32(i As Integer) As Integer
-            Return CInt(GetValue(i))
-        End Function
-        Public Function GetDateTime(i As Integer) As DateTime
-            Return CDate(GetValue(i))
-        End Function
-        Public Function GetFieldType(i As Integer) As Type
-            Return R.GetFieldType(i)
-        End Function
         Public Sub Close()
             R.Close()
             If Cmd IsNot Nothing Then Cmd.Dispose()
