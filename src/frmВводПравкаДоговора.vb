@@ -483,16 +483,19 @@ Partial Public Class frmВводПравкаДоговора
         Dim strWhere As String = " WHERE КодСубъектаРФ=? AND КодЛесничества=? AND НомерДоговора=? AND ДатаДоговора=?;"
 
         Using cn As New OleDb.OleDbConnection(String.Format(strConnBD, strBD))
+            Dim tr As OleDb.OleDbTransaction = Nothing
             Try
                 cn.Open()
-                Dim cmd As New OleDb.OleDbCommand("DELETE FROM " & tbl & strWhere, cn)
+                ' Удаление и вставка строк раздела — одной транзакцией: при ошибке раздел в базе остаётся прежним
+                tr = cn.BeginTransaction(IsolationLevel.ReadCommitted)
+                Dim cmd As New OleDb.OleDbCommand("DELETE FROM " & tbl & strWhere, cn, tr)
                 m_ПараметрыКлюча(cmd, cdLes_, cdNum_, cdDate_)
                 cmd.ExecuteNonQuery()
 
                 For Each rw As DataRow In dtTable.Rows
                     ' Строка без значений в базу не пишется
                     If Not valCols.Any(Function(c) c <> "dt" AndAlso rw(c).ToString <> "") Then Continue For
-                    cmd = New OleDb.OleDbCommand(sqlInsert, cn)
+                    cmd = New OleDb.OleDbCommand(sqlInsert, cn, tr)
                     m_ПараметрыКлюча(cmd, cdLes_, cdNum_, cdDate_)
                     cmd.Parameters.AddWithValue("?", rw(strCodes(i)).ToString)
                     For Each c As String In valCols
@@ -511,7 +514,7 @@ Partial Public Class frmВводПравкаДоговора
                     Case "Характеристика"
                         ' Общая площадь договора — строка 1100
                         Dim rw1100 As DataRow() = dtTable.Select("КодХарактеристики='1100'")
-                        cmd = New OleDb.OleDbCommand("UPDATE Договоры SET SqrAll=?" & strWhere, cn)
+                        cmd = New OleDb.OleDbCommand("UPDATE Договоры SET SqrAll=?" & strWhere, cn, tr)
                         If rw1100.Length > 0 AndAlso rw1100(0)("Значение").ToString <> "" Then
                             cmd.Parameters.AddWithValue("?", CDbl(rw1100(0)("Значение")))
                         Else
@@ -520,14 +523,16 @@ Partial Public Class frmВводПравкаДоговора
                         m_ПараметрыКлюча(cmd, cdLes_, cdNum_, cdDate_)
                         cmd.ExecuteNonQuery()
                     Case "Прекращение"
-                        cmd = New OleDb.OleDbCommand("UPDATE Договоры SET Прекращен=?" & strWhere, cn)
+                        cmd = New OleDb.OleDbCommand("UPDATE Договоры SET Прекращен=?" & strWhere, cn, tr)
                         cmd.Parameters.AddWithValue("?", dtTable.AsEnumerable.Any(Function(r) r("ДатаПрекращения").ToString <> ""))
                         m_ПараметрыКлюча(cmd, cdLes_, cdNum_, cdDate_)
                         cmd.ExecuteNonQuery()
                 End Select
+                tr.Commit()
                 cn.Close()
                 dtTable.AcceptChanges()
             Catch ex As Exception
+                If tr IsNot Nothing Then tr.Rollback()
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибка при сохранении раздела")
                 Exit Sub
             End Try
@@ -639,6 +644,9 @@ Partial Public Class frmВводПравкаДоговора
             ' Без нового срока сведений о предыдущем договоре нет
             txtbox_НомерДоговораСтар.Text = ""
             m_ЗадатьДату(datepicker_ДатаДоговораСтар, DBNull.Value)
+            ' Связанный список после первого -1 возвращается к первой строке (позиция его источника не бывает -1),
+            ' второй -1 оставляет его пустым
+            cmbox_ОснованиеПредСтар.SelectedIndex = -1
             cmbox_ОснованиеПредСтар.SelectedIndex = -1
         End If
     End Sub

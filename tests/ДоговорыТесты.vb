@@ -147,6 +147,13 @@ Public Class ДоговорыТесты
             Строка(ф.dtGrid_2, "1100").Cells("Значение").Value = ""
             Строка(ф.dtGrid_2, "1210").Cells("Значение").Value = "50"
             Строка(ф.dtGrid_2, "1310").Cells("Значение").Value = "10,5"
+            ' Значение, которое не читается числом: ошибка, раздел в базе прежний
+            Строка(ф.dtGrid_2, "1120").Cells("Значение").Value = "1O"
+            с.Нажать(ф.btn_2_СохранитьДанные)
+            Assert.Contains("1O", с.Сообщения.Single())
+            Assert.Equal("1100=120.5", с.Выполнить("SELECT group_concat(КодХарактеристики || '=' || Значение) FROM Характеристика"))
+            с.Сообщения.Clear()
+            Строка(ф.dtGrid_2, "1120").Cells("Значение").Value = ""
             с.Нажать(ф.btn_2_СохранитьДанные)
             Assert.Equal(50.0, CDbl(с.Выполнить("SELECT Значение FROM Характеристика WHERE КодХарактеристики = '1200'")))
             Assert.Equal(60.5, CDbl(с.Выполнить("SELECT Значение FROM Характеристика WHERE КодХарактеристики = '1100'")))
@@ -213,6 +220,9 @@ Public Class ДоговорыТесты
             Assert.True(ф.datepicker_ДатаДоговораСтар.Checked)
             с.Нажать(ф.btn_0_СохранитьДанные)
             Assert.Equal("15-А|2020-03-05|2", с.Выполнить("SELECT НомерДоговораСтар || '|' || date(ДатаДоговораСтар) || '|' || КодОснованияПредоставленияУчасткаСтар FROM Договоры WHERE НомерДоговора = '16-А'"))
+            ф.checkbox_ЗаключенНовСрок.Checked = False
+            с.Нажать(ф.btn_0_СохранитьДанные)
+            Assert.Equal("||", с.Выполнить("SELECT ifnull(НомерДоговораСтар, '') || '|' || ifnull(ДатаДоговораСтар, '') || '|' || ifnull(КодОснованияПредоставленияУчасткаСтар, '') FROM Договоры WHERE НомерДоговора = '16-А'"))
         End Using
     End Sub
 
@@ -291,10 +301,13 @@ Public Class ДоговорыТесты
         Using с As New Среда
             с.Данные()
             Dim сп = Список(с)
-            сп.dtGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("НомерДоговора").Value.ToString = "16-А").Cells("chk_Delete").Value = True
+            сп.dtGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("НомерДоговора").Value.ToString = "15-А").Cells("chk_Delete").Value = True
             с.Нажать(сп.btn_DeleteContract)
-            Assert.Equal("15-А", с.Выполнить("SELECT group_concat(НомерДоговора) FROM Договоры"))
-            Assert.Equal("15-А", сп.dtGrid.Rows.Cast(Of DataGridViewRow).Single().Cells("НомерДоговора").Value)
+            Assert.Equal("16-А", с.Выполнить("SELECT group_concat(НомерДоговора) FROM Договоры"))
+            Assert.Equal("16-А", сп.dtGrid.Rows.Cast(Of DataGridViewRow).Single().Cells("НомерДоговора").Value)
+            ' Разделы удалённого договора удалены с ним; прекращение договора 16-А осталось
+            Assert.Equal("16-А", с.Выполнить("SELECT group_concat(НомерДоговора) FROM (SELECT НомерДоговора FROM Характеристика UNION ALL SELECT НомерДоговора FROM ОбъемыЗаготовкиДревесины " &
+                                             "UNION ALL SELECT НомерДоговора FROM ОбъемыМероприятий UNION ALL SELECT НомерДоговора FROM Нарушения UNION ALL SELECT НомерДоговора FROM АренднаяПлата UNION ALL SELECT НомерДоговора FROM Прекращение)"))
         End Using
     End Sub
 End Class
