@@ -7,23 +7,25 @@ Public Class СтатистикаТесты
         Return с.Открытая(Of frmСтатистика)()
     End Function
 
-    ' J17: строка по субъекту первой, затем лесничество организации; число и площадь по виду права.
+    ' J17: строка по субъекту первой, затем лесничество организации; число и площадь по виду права (ПБП — в своём столбце).
     <Fact>
     Public Sub Статистика_ПоЛесничествуОрганизации()
         Using с As New Среда
             с.Данные()
-            с.Выполнить("UPDATE Договоры SET КодВидПраваПользования = '4' WHERE НомерДоговора = '16-А'")
+            с.Выполнить("UPDATE Договоры SET КодВидПраваПользования = '2' WHERE НомерДоговора = '16-А'")
             Dim f = Открыть(с)
             Assert.Empty(с.Сообщения)
             Dim строки = f.dtGrid.Rows.Cast(Of DataGridViewRow).ToList()
             Assert.Equal(2, строки.Count)
+            Assert.True(f.dtGrid.Columns("cntПБП").Visible)
+            Assert.Equal("Количество договоров ПБП, шт", f.dtGrid.Columns("cntПБП").HeaderText)
             Assert.Equal("ПО СУБЪЕКТУ", строки(0).Cells("НаименованиеЛесничества").Value)
             Assert.Equal("Кемеровское", строки(1).Cells("НаименованиеЛесничества").Value)
             For Each r In строки
                 Assert.Equal(1, CInt(r.Cells("cntАренда").Value))
                 Assert.Equal(120.5, CDbl(r.Cells("sqrlАренда").Value))
-                Assert.Equal(1, CInt(r.Cells("cntС").Value))
-                Assert.Equal(30.0, CDbl(r.Cells("sqrlС").Value))
+                Assert.Equal(1, CInt(r.Cells("cntПБП").Value))
+                Assert.Equal(30.0, CDbl(r.Cells("sqrlПБП").Value))
                 Assert.Equal(DBNull.Value, r.Cells("cntБП").Value)
             Next
             с.Нажать(f.btn_Close)
