@@ -1579,7 +1579,7 @@ Partial Class frmВводПравкаДоговора
         Me.lbl_20000.Name = "lbl_20000"
         Me.lbl_20000.Size = New System.Drawing.Size(439, 21)
         Me.lbl_20000.TabIndex = 13
-        Me.lbl_20000.Text = "Иной вид использования (20000)"
+        Me.lbl_20000.Text = "Аквакультура (рыбоводство)"
         '
         'chbox_07000
         '
@@ -1832,7 +1832,7 @@ Partial Class frmВводПравкаДоговора
         Me.lbl_17000.Name = "lbl_17000"
         Me.lbl_17000.Size = New System.Drawing.Size(439, 21)
         Me.lbl_17000.TabIndex = 35
-        Me.lbl_17000.Text = "Иные виды использования"
+        Me.lbl_17000.Text = "Объекты, не связанные с созданием лесной инфраструктуры"
         '
         'chbox_18000
         '
@@ -1855,7 +1855,7 @@ Partial Class frmВводПравкаДоговора
         Me.lbl_18000.Name = "lbl_18000"
         Me.lbl_18000.Size = New System.Drawing.Size(439, 21)
         Me.lbl_18000.TabIndex = 37
-        Me.lbl_18000.Text = "Вид использования 18000"
+        Me.lbl_18000.Text = "Иные виды использования лесов"
         '
         'chbox_19000
         '
