@@ -109,6 +109,9 @@ Partial Public Class frmВводПравкаДоговора
     End Sub
 
     Private Sub m_ВыбратьЗначение(cmbox As ComboBox, value As Object)
+        ' Связанный список после первого -1 возвращается к первой строке (позиция его источника не бывает -1),
+        ' второй -1 оставляет его пустым
+        cmbox.SelectedIndex = -1
         cmbox.SelectedIndex = -1
         If Not IsDBNull(value) Then cmbox.SelectedValue = value
     End Sub
@@ -644,10 +647,7 @@ Partial Public Class frmВводПравкаДоговора
             ' Без нового срока сведений о предыдущем договоре нет
             txtbox_НомерДоговораСтар.Text = ""
             m_ЗадатьДату(datepicker_ДатаДоговораСтар, DBNull.Value)
-            ' Связанный список после первого -1 возвращается к первой строке (позиция его источника не бывает -1),
-            ' второй -1 оставляет его пустым
-            cmbox_ОснованиеПредСтар.SelectedIndex = -1
-            cmbox_ОснованиеПредСтар.SelectedIndex = -1
+            m_ВыбратьЗначение(cmbox_ОснованиеПредСтар, DBNull.Value)
         End If
     End Sub
 
