@@ -8,6 +8,8 @@ Partial Module L_Аналитика
     Public Sub L_Отчеты_ЗаготовкаНедревесных_СВОД(ByVal Num As Integer)
         Dim StrSQL As String = ""
         Dim zzz As Integer
+        Dim MyEXCEL
+        Dim str_файл As String = ""
         Using cn As OleDbConnection = New OleDbConnection(String.Format(strConnBD, strBD)) 'Открыли соединение с БД
 
             Try
@@ -435,8 +437,7 @@ Partial Module L_Аналитика
 
                     ' Excel is late bound, so member names such as cells, select and SaveAs are
                     ' only checked at run time.
-                    Dim MyEXCEL = CreateObject("Excel.Application")
-                    Dim str_файл As String
+                    MyEXCEL = CreateObject("Excel.Application")
                     For i = 0 To с_Шаблон.Count - 1
                         strInQuery = zc & "\Шаблоны\" & с_Шаблон(i) & ".xlsx"
                         ' The output folder is named year_month_day without zero padding, and the
@@ -556,8 +557,8 @@ Partial Module L_Аналитика
 
                     Next
 
-                    ' Excel is quit only on this path; on error, the handler calls KillKillEXCEL
-                    ' instead.
+                    ' Excel is quit here on success; on error the handler quits it (error 55) or
+                    ' calls KillKillEXCEL.
                     MyEXCEL.quit()
                     MyEXCEL = Nothing
                     cn.Close()
@@ -567,9 +568,10 @@ Partial Module L_Аналитика
                 End If
             Catch ex As Exception
                 ' Error 55 is reported as the output workbook being open. Any other error is shown
-                ' with its number and KillKillEXCEL is called.
+                ' with its number and KillKillEXCEL is called; on error 55 only this run's Excel is quit.
                 If Err.Number = 55 Then
-                    MsgBox("Файл с именем 6-ОИП_Договоры_4_Объемы использования.xlsx открыт. Закройте файл и повторите операцию.")
+                    MsgBox("Файл с именем " & IO.Path.GetFileName(str_файл) & " открыт. Закройте файл и повторите операцию.")
+                    If MyEXCEL IsNot Nothing Then MyEXCEL.quit()
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
                     Call KillKillEXCEL()
