@@ -18,6 +18,7 @@ Partial Module L_Аналитика
         Dim rs_db As OleDbDataReader
         Dim rs_db1 As OleDbDataReader
         Dim NameFile_Out As String
+        Dim XL As Object = Nothing
         ' The connection string is built by putting Параметры.strBD into the Параметры.strConnBD
         ' format.
         Using CN = New OleDbConnection(String.Format(Параметры.strConnBD, Параметры.strBD))
@@ -104,7 +105,7 @@ Partial Module L_Аналитика
                     End While
                     rs_db.Close()
 
-                    Dim XL As Object = CreateObject("Excel.Application")
+                    XL = CreateObject("Excel.Application")
                     For g = 0 To MassFileXLS.Count - 1
                         TempFileXLS = curr_dir & "\Шаблоны\" & MassFileXLS.Item(g) & ".xlsx"
                         NEWfileXLS = curr_dir & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
@@ -206,8 +207,8 @@ Partial Module L_Аналитика
                         rs_db.Close()
                     Next
 
-                    ' Excel is quit here only on the success path. On most errors it is handled by
-                    ' KillKillEXCEL in the Catch block instead.
+                    ' Excel is quit here on the success path. On errors the Catch block quits it
+                    ' (error 55) or calls KillKillEXCEL.
                     XL.quit
                     XL = Nothing
                     CN.Close()
@@ -220,10 +221,10 @@ Partial Module L_Аналитика
                 End If
             Catch ex As Exception
                 ' Err.Number 55 is the Visual Basic runtime error "File already open". The message
-                ' names a fixed file whatever file was involved, and for this code Excel is not
-                ' quit.
+                ' names the output file, and only this run's Excel is quit.
                 If Err.Number = 55 Then
-                    MsgBox("Файл с именем 6-ОИП_Договоры_6_Объемы работ.xlsx открыт. Закройте файл и повторите операцию.")
+                    MsgBox("Файл с именем " & IO.Path.GetFileName(NameFile_Out) & " открыт. Закройте файл и повторите операцию.")
+                    If XL IsNot Nothing Then XL.quit()
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
                     KillKillEXCEL()
