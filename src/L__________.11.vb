@@ -6,6 +6,8 @@ Partial Module L_Аналитика
         ' Single quotes are doubled so Num can sit inside the quoted SQL literals below; every
         ' query here builds its filter from numSql.
         Dim numSql As String = Replace(Num, "'", "''")
+        Dim objExcel As Object = Nothing
+        Dim str As String = ""
         Using connect As New OleDb.OleDbConnection(String.Format(Параметры.strConnBD, Параметры.strBD))
             Try
                 ' Data rows start at row 10 of the template sheet. Сетка below also starts its
@@ -61,14 +63,13 @@ Partial Module L_Аналитика
                         subr = oleReader(0)
                     End While
                     oleReader.Close()
-                    Dim objExcel As Object = CreateObject("Excel.Application")
+                    objExcel = CreateObject("Excel.Application")
                     For k = 0 To strFile1.Count - 1 'цикл по файлам-шаблонам
                         Dim strFileTemplate = strArchivePath & "\Шаблоны\" & strFile1(k) & ".xlsx"
                         ' Month and day are not zero-padded, so this name can differ from a
                         ' zero-padded date folder.
                         Dim strFileSave = strArchivePath & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
 
-                        Dim str As String
                         ' Num must be "1" to "5" for an output name to be built. Left drops the
                         ' last 13 characters, "_СВОД_субъект", leaving "8_Прекращение права
                         ' пользования".
@@ -200,9 +201,10 @@ Partial Module L_Аналитика
                     MsgBox("Нет данных!!!")
                 End If
             Catch ex As Exception
-                ' Error 55 is the runtime's "file already open" code.
+                ' Error 55 is the runtime's "file already open" code; only this run's Excel is quit.
                 If Err.Number = 55 Then
-                    MsgBox("Файл с именем 6-ОИП_Договоры_8_Прекращение.xlsx открыт. Закройте файл и повторите операцию.")
+                    MsgBox("Файл с именем " & IO.Path.GetFileName(str) & " открыт. Закройте файл и повторите операцию.")
+                    If objExcel IsNot Nothing Then objExcel.quit()
                 Else
                     MsgBox(Err.Number & ": " + ex.Message)
                     KillKillEXCEL()
