@@ -14,6 +14,7 @@ Partial Module L_Аналитика
         Dim Выражение As String = ""
 
         Dim k, kk, kkk As Integer
+        Dim oApp = Nothing, ПутьОтчета As String = ""
 
         Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
             Try
@@ -27,7 +28,7 @@ Partial Module L_Аналитика
                 ' is not always the folder of the executable.
                 Dim ПутьШаблона As String = Directory.GetCurrentDirectory 'папка, где лежат шаблоны
                 Dim Год As String = "", НаименованиеСубъекта As String = ""
-                Dim fStr1 As String, fStr2 As String, ПутьФайла As String, ПутьОтчета As String
+                Dim fStr1 As String, fStr2 As String, ПутьФайла As String
 
                 ' Runs before any report path under "Выходные_документы" is built or saved.
                 L_АктВыполненияРабот.L_СозданиеПапки_ПодПапки()
@@ -755,7 +756,7 @@ Partial Module L_Аналитика
 
                     ' One late-bound Excel instance serves all templates and is quit only after
                     ' the last one.
-                    Dim oApp = CreateObject("Excel.Application")
+                    oApp = CreateObject("Excel.Application")
                     For s As Integer = 0 To files.Count - 1
                         ПутьФайла = ПутьШаблона & "\Шаблоны\" & files(s) & ".xlsx"
                         ' The folder name is built from Year, Month and Day of Now without zero
@@ -875,11 +876,12 @@ Partial Module L_Аналитика
                 End If
                 Exit Sub
             Catch ex As Exception
-                ' Error 55 is reported as an open output file. Any other error is shown with its
-                ' number, and KillKillEXCEL is called.
+                ' Error 55 is reported as an open output file, and only this run's Excel is quit.
+                ' Any other error is shown with its number, and KillKillEXCEL is called.
                 If Err().Number = 55 Then
 
-                    MsgBox("Файл с именем 6-ОИП_Договоры_3_Заготовка древесины.xlsx открыт. Закройте файл и повторите операцию.")
+                    MsgBox("Файл с именем " & IO.Path.GetFileName(ПутьОтчета) & " открыт. Закройте файл и повторите операцию.")
+                    If oApp IsNot Nothing Then oApp.quit()
                 Else
                     MsgBox(Err().Number & ": " & ex.Message)
                     KillKillEXCEL()
