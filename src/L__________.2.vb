@@ -4,6 +4,7 @@ Partial Module L_Аналитика
 
 
     Public Sub L_6_ОИП_Свод()
+        Dim XL = Nothing, fileName As String = ""
         Using conn As New OleDbConnection(String.Format(strConnBD, strBD))
             Try
                 Dim codeSub As String = Параметры.codeSub
@@ -15,7 +16,6 @@ Partial Module L_Аналитика
                 Dim t As Integer
                 Dim i As Integer
                 Dim strPath As String = IO.Directory.GetCurrentDirectory
-                Dim XL
                 Dim pDate As String = ""
                 Dim pSubjectName As String = ""
                 ' Month and day are not zero-padded in the folder name.
@@ -73,6 +73,7 @@ Partial Module L_Аналитика
                     " HAVING (((ОбъемыЗаготовкиДревесины.КодВидИcпользованияЛесов)='01000') AND ((Договоры.Прекращен)=False)) UNION " &
                     " SELECT Val(Сп_ВидИcпользованияЛесов.КодСтроки24ОИП) AS КодСтроки, Count(ОбъемыЗаготовкиНеДревесины.НомерДоговора) AS [Count-НомерДоговора], Sum(ОбъемыЗаготовкиНеДревесины.ПлощадьУстан) AS [Sum-SqrAll], Договоры.КодВидПраваПользования, Year([ОбъемыЗаготовкиНеДревесины].[ДатаДоговора]) AS Выражение1 " &
                     " FROM Договоры INNER JOIN (ОбъемыЗаготовкиНеДревесины INNER JOIN Сп_ВидИcпользованияЛесов ON ОбъемыЗаготовкиНеДревесины.КодВидИcпользованияЛесов = Сп_ВидИcпользованияЛесов.КодВидИcпользованияЛесов) ON (Договоры.ДатаДоговора = ОбъемыЗаготовкиНеДревесины.ДатаДоговора) AND (Договоры.НомерДоговора = ОбъемыЗаготовкиНеДревесины.НомерДоговора) AND (Договоры.КодЛесничества = ОбъемыЗаготовкиНеДревесины.КодЛесничества) AND (Договоры.КодСубъектаРФ = ОбъемыЗаготовкиНеДревесины.КодСубъектаРФ) " &
+                    " WHERE (((Договоры.Прекращен)=False)) " &
                     " GROUP BY Val(Сп_ВидИcпользованияЛесов.КодСтроки24ОИП), Договоры.КодВидПраваПользования, Year([ОбъемыЗаготовкиНеДревесины].[ДатаДоговора])) " &
                     " AS L_6_ОИП_Свод " &
                     " WHERE (((L_6_ОИП_Свод.КодВидПраваПользования)='{0}') AND ((L_6_ОИП_Свод.Год)={1}));"
@@ -181,7 +182,6 @@ Partial Module L_Аналитика
                 End While
                 myReader.Close()
 
-                Dim fileName As String
                 ' With all forestries (*), the file is named by the short subject name. Otherwise
                 ' it is named by subject and forestry codes, so runs for different forestries do
                 ' not overwrite each other.
@@ -392,10 +392,11 @@ Partial Module L_Аналитика
                     MsgBox("Нет данных!!!")
                 End If
             Catch ex As Exception
-                ' Error 55 only shows the open-file message. All other errors also call
-                ' KillKillEXCEL.
+                ' Error 55 shows the open-file message and quits only this run's Excel. All other
+                ' errors also call KillKillEXCEL.
                 If Err.Number = 55 Then
-                    MsgBox("Файл с именем Отчёт_по_договору.xlsx открыт. Закройте файл и повторите операцию.")
+                    MsgBox("Файл с именем " & IO.Path.GetFileName(fileName) & " открыт. Закройте файл и повторите операцию.")
+                    If XL IsNot Nothing Then XL.quit()
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
                     KillKillEXCEL()
