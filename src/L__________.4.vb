@@ -10,6 +10,7 @@ Partial Module L_Аналитика
     ''' L_ПараметрыДоговора.
     ''' </summary>
     Public Sub L_Договор()
+        Dim myExcel = Nothing
         Using conn As New OleDbConnection(String.Format(strConnBD, strBD))
             Try
                 'Объявляем переменные
@@ -116,7 +117,7 @@ Partial Module L_Аналитика
                 potokData.Close()
                 ' Excel is driven late-bound through COM, so every member call below is resolved
                 ' at run time.
-                Dim myExcel = CreateObject("Excel.Application")
+                myExcel = CreateObject("Excel.Application")
                 For i As Integer = 0 To namesSheets.Count - 1
                     sFile = curDir & "\" & "Шаблоны\" & namesSheets(i) & ".xlsx"
                     ' The opened template becomes ActiveWorkbook, which all the sheet lookups
@@ -156,9 +157,9 @@ Partial Module L_Аналитика
                             L_ПараметрыДоговора(command, slLes, slNumDog, dDateDog)
                             potokData = command.ExecuteReader
                             While potokData.Read
-                                ' Columns 0 to 26 of the row go, in query order, to C14 through
-                                ' C40. The SELECT list and the template rows must stay aligned.
-                                For g As Integer = 0 To 26
+                                ' Columns 0 to 29 of the row go, in query order, to C14 through
+                                ' C43. The SELECT list and the template rows must stay aligned.
+                                For g As Integer = 0 To potokData.FieldCount - 1
                                     myWS.cells(14 + g, 3).value = potokData(g)
                                 Next
                             End While
@@ -392,10 +393,12 @@ Partial Module L_Аналитика
                 L_Выполнение_ПБ.Close()
                 MsgBox("Отчёт по договору сохранён в папку " & dirName)
             Catch ex As Exception
-                ' Error 55 is reported as the report file being open. Any other error shows its
-                ' number and message, and KillKillEXCEL is called.
+                ' Error 55 is reported as the report file being open, and only this run's Excel
+                ' is quit. Any other error shows its number and message, and KillKillEXCEL is
+                ' called.
                 If Err.Number = 55 Then
                     MsgBox("Файл с именем Отчёт_по_договору.xlsx открыт. Закройте файл и повторите операцию.")
+                    If myExcel IsNot Nothing Then myExcel.quit()
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
                     Call KillKillEXCEL()

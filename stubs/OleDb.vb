@@ -320,6 +320,11 @@ Namespace Global.System.Data.OleDb
                 Return R.HasRows
             End Get
         End Property
+        Public ReadOnly Property FieldCount As Integer
+            Get
+                Return R.FieldCount
+            End Get
+        End Property
         Public Function Read() As Boolean
             Return R.Read()
         End Function
