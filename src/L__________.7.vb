@@ -410,12 +410,10 @@ Partial Module L_Аналитика
                             End While
                             dr1.Close()
                             ' The totals query reuses a slice of this sheet's own query. It starts
-                            ' at character 201 and has length Len - 423, so it drops the first 200
-                            ' and the last 223 characters. Any change to the leading column list
-                            ' or the trailing GROUP BY text of the three queries, whitespace
-                            ' included, moves the slice. The result is then no longer valid SQL
-                            ' after the "'' as " prefix.
-                            Sql = "SELECT 'Итого ' AS В1, '' as D2, '' as D3, '' as D4, '' as D5, '' as " & Mid(ListListListListList(ii), 201, Len(ListListListListList(ii)) - 423)
+                            ' at the first "Sum(" and ends before " GROUP BY", so it drops the
+                            ' leading column list and the trailing GROUP BY text. The seven leading
+                            ' columns are replaced by the label and blank columns.
+                            Sql = "SELECT 'Итого ' AS В1, '' as D2, '' as D3, '' as D4, '' as D5, '' as D6, '' as D7, " & Mid(ListListListListList(ii), InStr(ListListListListList(ii), "Sum("), InStr(ListListListListList(ii), " GROUP BY") - InStr(ListListListListList(ii), "Sum("))
                             ' The totals row sits directly under the data. When the query returns
                             ' no rows it lands on row 12, the first data row.
                             Call CFRXLOut(myWS, Sql, iRow + iCount, 1)
