@@ -3,13 +3,14 @@ Partial Module L_Аналитика
 
         Dim strSQL As String = ""
         Using cnADOConnection As New OleDb.OleDbConnection(String.Format(strConnBD, strBD))
+            Dim oApplication
+            Dim fullname As String = ""
             Try
                 Dim Lit As Integer = 9
                 Dim i As Integer
                 Dim k As Integer = 1
                 Dim kk As Integer = 0
                 Dim sPath As String = System.IO.Directory.GetCurrentDirectory
-                Dim oApplication
                 Dim СтрПериод As String = ""
                 Dim subect As String = ""
                 ' Single quotes are doubled so Num can sit inside the quoted Access literals in
@@ -35,7 +36,6 @@ Partial Module L_Аналитика
                         Exit Sub
                     End If
                 Next j
-                Dim fullname As String = ""
 
                 ' Открытие подключения
                 cnADOConnection.Open()
@@ -281,7 +281,9 @@ Partial Module L_Аналитика
                 ' Error 55 is treated as the output file being open elsewhere. That case shows a
                 ' message and does not call KillKillEXCEL.
                 If Err.Number = 55 Then
-                    Call MsgBox("Файл с именем 6-ОИП_Договоры_7_Нарушения.xlsx открыт. Закройте файл и повторите операцию.")
+                    Call MsgBox("Файл с именем " & System.IO.Path.GetFileName(fullname) & " открыт. Закройте файл и повторите операцию.")
+                    If oApplication IsNot Nothing Then oApplication.quit
+                    oApplication = Nothing
 
                 Else
                     Call MsgBox(Err.Number & ": " & ex.Message)
