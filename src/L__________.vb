@@ -5,6 +5,7 @@ Partial Module L_Аналитика
     Public Sub L_9_ГЛР_Свод()
         ' The Using block disposes the connection on every exit, including the early Exit Sub
         ' paths.
+        Dim objExcel As Object = Nothing, old_path As String = ""
         Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
             Try
                 Dim kodSub As String = codeSub
@@ -110,7 +111,7 @@ Partial Module L_Аналитика
                 ' For the whole region the file is named after the region, otherwise after the
                 ' district. The path does not depend on the template, so every template iteration
                 ' saves to the same file.
-                Dim old_path As String = ddir & "\Сведения для сравнения с 9-ГЛР_" & Кавычки(IIf(codeLes = "*", nsbrf, nles)) & ".xlsx"
+                old_path = ddir & "\Сведения для сравнения с 9-ГЛР_" & Кавычки(IIf(codeLes = "*", nsbrf, nles)) & ".xlsx"
                 ' Removing an existing file first keeps SaveAs from stopping at an overwrite
                 ' prompt.
                 If Dir(old_path) <> Nothing Then Kill(old_path)
@@ -118,7 +119,6 @@ Partial Module L_Аналитика
                 Dim today As String = Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
 
                 '------------------------------------------------
-                Dim objExcel As Object
                 objExcel = CreateObject("Excel.Application")
                 For v As Integer = 0 To spisok_list.Count - 1
                     '---Открываем шаблон-----
@@ -253,7 +253,8 @@ Partial Module L_Аналитика
                 MsgBox("Отчёт по договору сохранён в папку " & ddir)
             Catch ex As Exception
                 If Err.Number = 55 Then
-                    MsgBox("Файл с именем Отчёт_по_договору.xlsx открыт. Закройте файл и повторите операцию.")
+                    MsgBox("Файл с именем " & Path.GetFileName(old_path) & " открыт. Закройте файл и повторите операцию.")
+                    If objExcel IsNot Nothing Then objExcel.quit()
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
                     KillKillEXCEL()
