@@ -81,6 +81,7 @@ Public Sub Выгрузить_Excel(ByVal myName As String, ByVal mySQL As Strin
     Dim objQ As Object = New Object
     Dim catalogs As String = System.IO.Directory.GetCurrentDirectory
     L_СозданиеПапки()
+    System.IO.Directory.CreateDirectory(catalogs & "\Выходные_документы_" & Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now))
     Dim objEx As Object
     Try
         ' Deleting an existing file first means SaveAs never meets a file of the same name.
