@@ -42,7 +42,7 @@ Module L_program
             End If
         Catch ex As Exception
             CFRXLOut = False
-            myConnection.Close()
+            If myConnection.State <> ADODB.ObjectStateEnum.adStateClosed Then myConnection.Close()
             MsgBox(ex.Message)
         End Try
     End Function
@@ -197,16 +197,15 @@ Module L_program
             Dim comm As OleDbCommand
             Dim reader As OleDbDataReader
 
-            sql = "SHOW COLUMNS FROM Выбор_L_ВР_лесн;"
+            sql = "SELECT * FROM Выбор_L_ВР_лесн;"
 
             comm = New OleDbCommand(sql, Параметры.cn)
             reader = comm.ExecuteReader()
 
-            While reader.Read() = True
-                ' Each row overwrites col, so the value comes from the last row read; on an error
-                ' nothing is assigned and Nothing is returned.
-                col = reader(kol)
-            End While
+            ' The name of column kol is taken from the result's schema; on an error
+            ' nothing is assigned and Nothing is returned.
+            col = reader.GetName(kol)
+            reader.Close()
             Get_Column = col
         Catch ex As Exception
             MsgBox(ex.Message)

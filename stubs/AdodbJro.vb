@@ -1,6 +1,11 @@
 ' Stand-in for the COM libraries ADODB (Connection, Recordset — as L_program.CFRXLOut uses them) and
 ' JRO (JetEngine.CompactDatabase — as L_program.СжатьБазу uses it), over the Jet stand-in in OleDb.vb.
 Namespace Global.ADODB
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+        adStateOpen = 1
+    End Enum
+
     Public Class Connection
         Public ConnectionString As String
         Friend Cn As Global.System.Data.OleDb.OleDbConnection
@@ -14,6 +19,11 @@ Namespace Global.ADODB
             If Cn IsNot Nothing Then Cn.Close()
             Cn = Nothing
         End Sub
+        Public ReadOnly Property State As ObjectStateEnum
+            Get
+                Return If(Cn IsNot Nothing AndAlso Cn.State = ConnectionState.Open, ObjectStateEnum.adStateOpen, ObjectStateEnum.adStateClosed)
+            End Get
+        End Property
     End Class
 
     Public Class Recordset
