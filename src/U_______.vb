@@ -38,6 +38,7 @@ Module U_Импорт
                 ' File.Create truncates an existing file of that name.
                 Using decompressedFileStream As FileStream = File.Create(newFileName)
                     Using decompressionStream As New GZipStream(originalFileStream, CompressionMode.Decompress)
+                        decompressionStream.CopyTo(decompressedFileStream)
                         Console.WriteLine("Decompressed: {0}", fileToDecompress.Name)
                     End Using
                 End Using
@@ -171,7 +172,7 @@ Module U_Импорт
 
                             'region РЕЕСТР
                             comm.CommandText = "INSERT INTO РеестрЛесопользователейВрем ( Id_LP, КодСубъектаРФ, КодЛесничества, Лесопользователь, ЮридическийАдрес, ФактическийАдрес, " &
-                                               " ИНН, ОПФ_краткое, ОПФ_полное ) " & " SELECT  *  FROM [РеестрЛесопользователей] IN '" + BD_Imp + "' WHERE КодСубъектаРФ ='" + Replace(codeSub, "'", "''") + "'"
+                                               " ИНН, ОПФ_краткое, ОПФ_полное ) " & " SELECT  *  FROM [РеестрЛесопользователей] IN '" + Replace(BD_Imp, "'", "''") + "' WHERE КодСубъектаРФ ='" + Replace(codeSub, "'", "''") + "'"
                             comm.ExecuteNonQuery()
 
                             ' Keys are the staged lessees whose Id_LP is not yet in the main
@@ -265,7 +266,7 @@ Module U_Импорт
 
                                     cntRecLP_Ins = 0
                                     SQLr = "INSERT INTO " + arrTable(i) + " SELECT * FROM (SELECT Dog.* FROM " + arrTable(i) +
-                                           " RIGHT JOIN (SELECT * FROM " + arrTable(i) + " IN '" + BD_Imp + "')  AS Dog ON (" + arrTable(i) +
+                                           " RIGHT JOIN (SELECT * FROM " + arrTable(i) + " IN '" + Replace(BD_Imp, "'", "''") + "')  AS Dog ON (" + arrTable(i) +
                                            ".КодСубъектаРФ = Dog.КодСубъектаРФ) AND (" + arrTable(i) + ".КодЛесничества = Dog.КодЛесничества)" +
                                            " AND (" + arrTable(i) + ".НомерДоговора = Dog.НомерДоговора) AND (" + arrTable(i) + ".ДатаДоговора = Dog.ДатаДоговора)" +
                                            " WHERE (((" + arrTable(i) + ".КодСубъектаРФ) Is Null) AND ((" + arrTable(i) + ".КодЛесничества) Is Null) AND ((" +
@@ -280,7 +281,7 @@ Module U_Импорт
                                     ' columns that file's version has.
                                     If arrTable(i) = "Договоры" Then
                                         SQLr = "UPDATE Договоры " &
-                                               " INNER JOIN (SELECT * FROM Договоры IN '" + BD_Imp + "')  AS Dog ON (Договоры.ДатаДоговора = Dog.ДатаДоговора) AND (Договоры.НомерДоговора = Dog.НомерДоговора) AND (Договоры.КодЛесничества = Dog.КодЛесничества) AND (Договоры.КодСубъектаРФ = Dog.КодСубъектаРФ) " &
+                                               " INNER JOIN (SELECT * FROM Договоры IN '" + Replace(BD_Imp, "'", "''") + "')  AS Dog ON (Договоры.ДатаДоговора = Dog.ДатаДоговора) AND (Договоры.НомерДоговора = Dog.НомерДоговора) AND (Договоры.КодЛесничества = Dog.КодЛесничества) AND (Договоры.КодСубъектаРФ = Dog.КодСубъектаРФ) " &
                                                "SET Договоры.Id_LP = Dog.Id_LP, Договоры.КодВидПраваПользования = Dog.КодВидПраваПользования, Договоры.Местоположение = Dog.Местоположение, " &
                                                "Договоры.SqrAll = Dog.SqrAll, Договоры.КодСрокДействия = Dog.КодСрокДействия, Договоры.КадастровыйНомер = Dog.КадастровыйНомер, " &
                                                "Договоры.НомерУчетнойЗаписиГЛР = Dog.НомерУчетнойЗаписиГЛР, Договоры.НомерГосРегистрации = Dog.НомерГосРегистрации, Договоры.ДатаГосРегистрации = Dog.ДатаГосРегистрации, " &
@@ -296,11 +297,11 @@ Module U_Импорт
                                     Else
                                         'Все таблицы кроме "Договоры"
                                         SQLr = String.Format("DELETE Base.* FROM {0} AS Base INNER JOIN (SELECT * FROM Договоры IN '{1}')  AS Dog " &
-                                                             "ON (Base.ДатаДоговора = Dog.ДатаДоговора) AND (Base.НомерДоговора = Dog.НомерДоговора) AND (Base.КодЛесничества = Dog.КодЛесничества) AND (Base.КодСубъектаРФ = Dog.КодСубъектаРФ);", arrTable(i), BD_Imp)
+                                                             "ON (Base.ДатаДоговора = Dog.ДатаДоговора) AND (Base.НомерДоговора = Dog.НомерДоговора) AND (Base.КодЛесничества = Dog.КодЛесничества) AND (Base.КодСубъектаРФ = Dog.КодСубъектаРФ);", arrTable(i), Replace(BD_Imp, "'", "''"))
                                         commInsert.CommandText = SQLr
                                         commInsert.ExecuteNonQuery()
 
-                                        SQLr = "INSERT INTO " + arrTable(i) + " SELECT * FROM (SELECT Dog.* FROM Договоры INNER JOIN (" + arrTable(i) + " RIGHT JOIN" & " (SELECT * FROM " + arrTable(i) + " IN '" + BD_Imp + "')  AS Dog " & "ON (" + arrTable(i) + ".ДатаДоговора = Dog.ДатаДоговора) AND (" + arrTable(i) + ".НомерДоговора = Dog.НомерДоговора) AND (" + arrTable(i) + ".КодЛесничества = Dog.КодЛесничества) AND (" + arrTable(i) + ".КодСубъектаРФ = Dog.КодСубъектаРФ)) ON (Договоры.ДатаДоговора = Dog.ДатаДоговора) AND (Договоры.НомерДоговора = Dog.НомерДоговора) AND (Договоры.КодЛесничества = Dog.КодЛесничества) AND (Договоры.КодСубъектаРФ = Dog.КодСубъектаРФ) " & "WHERE (((" + arrTable(i) + ".КодСубъектаРФ) Is Null) AND ((" + arrTable(i) + ".КодЛесничества) Is Null) AND ((" +
+                                        SQLr = "INSERT INTO " + arrTable(i) + " SELECT * FROM (SELECT Dog.* FROM Договоры INNER JOIN (" + arrTable(i) + " RIGHT JOIN" & " (SELECT * FROM " + arrTable(i) + " IN '" + Replace(BD_Imp, "'", "''") + "')  AS Dog " & "ON (" + arrTable(i) + ".ДатаДоговора = Dog.ДатаДоговора) AND (" + arrTable(i) + ".НомерДоговора = Dog.НомерДоговора) AND (" + arrTable(i) + ".КодЛесничества = Dog.КодЛесничества) AND (" + arrTable(i) + ".КодСубъектаРФ = Dog.КодСубъектаРФ)) ON (Договоры.ДатаДоговора = Dog.ДатаДоговора) AND (Договоры.НомерДоговора = Dog.НомерДоговора) AND (Договоры.КодЛесничества = Dog.КодЛесничества) AND (Договоры.КодСубъектаРФ = Dog.КодСубъектаРФ) " & "WHERE (((" + arrTable(i) + ".КодСубъектаРФ) Is Null) AND ((" + arrTable(i) + ".КодЛесничества) Is Null) AND ((" +
                                                arrTable(i) + ".НомерДоговора) Is Null) AND ((" + arrTable(i) + ".ДатаДоговора) Is Null)" &
                                                IIf(codeLesn = "*", "", " AND ((Dog.КодЛесничества)='" + Replace(codeLesn, "'", "''") + "')") & "))"
                                     End If
@@ -320,7 +321,7 @@ Module U_Импорт
                                         SQLr = "INSERT INTO ДоговорыКлючи " &
                                                "SELECT Base_F.КодСубъектаРФ, Base_F.КодЛесничества, " &
                                                "Base_F.НомерДоговора, Base_F.ДатаДоговора " &
-                                               "FROM Договоры AS Base RIGHT JOIN (SELECT * FROM Договоры IN '" + BD_Imp + "')  AS Base_F ON " &
+                                               "FROM Договоры AS Base RIGHT JOIN (SELECT * FROM Договоры IN '" + Replace(BD_Imp, "'", "''") + "')  AS Base_F ON " &
                                                "(Base.ДатаДоговора = Base_F.ДатаДоговора) AND (Base.НомерДоговора = Base_F.НомерДоговора) AND (Base.КодЛесничества = Base_F.КодЛесничества) AND (Base.КодСубъектаРФ = Base_F.КодСубъектаРФ) " &
                                                "WHERE (((Base.КодСубъектаРФ) Is Null) AND ((Base.КодЛесничества) Is Null) AND ((Base.НомерДоговора) Is Null) AND ((Base.ДатаДоговора) Is Null));"
                                         commInsert.CommandText = SQLr
@@ -329,7 +330,7 @@ Module U_Импорт
                                     End If
 
                                     'ADD
-                                    SQLr = "INSERT INTO " + arrTable(i) + " SELECT * FROM (SELECT Dog.* FROM " + "ДоговорыКлючи AS Keys LEFT JOIN" & " (SELECT * FROM " + arrTable(i) + " IN '" + BD_Imp + "')  AS Dog " & "ON (Keys.КодСубъектаРФ = Dog.КодСубъектаРФ) AND (Keys.КодЛесничества = Dog.КодЛесничества) AND (Keys.НомерДоговора = Dog.НомерДоговора) AND (Keys.ДатаДоговора = Dog.ДатаДоговора) " & "WHERE (Not (Dog.КодСубъектаРФ) Is Null) AND (Not (Dog.КодЛесничества) Is Null) AND (Not (Dog.НомерДоговора) Is Null) AND (Not (Dog.ДатаДоговора) Is Null)" &
+                                    SQLr = "INSERT INTO " + arrTable(i) + " SELECT * FROM (SELECT Dog.* FROM " + "ДоговорыКлючи AS Keys LEFT JOIN" & " (SELECT * FROM " + arrTable(i) + " IN '" + Replace(BD_Imp, "'", "''") + "')  AS Dog " & "ON (Keys.КодСубъектаРФ = Dog.КодСубъектаРФ) AND (Keys.КодЛесничества = Dog.КодЛесничества) AND (Keys.НомерДоговора = Dog.НомерДоговора) AND (Keys.ДатаДоговора = Dog.ДатаДоговора) " & "WHERE (Not (Dog.КодСубъектаРФ) Is Null) AND (Not (Dog.КодЛесничества) Is Null) AND (Not (Dog.НомерДоговора) Is Null) AND (Not (Dog.ДатаДоговора) Is Null)" &
                                            IIf(Параметры.codeLes <> "*", " AND Dog.КодЛесничества='" + Replace(codeLesn, "'", "''") + "'", "") & ")"
 
                                 End If
@@ -407,11 +408,9 @@ Module U_Импорт
 
                             End Using
 
-                            ' strError can only be non-empty here when the warning above was set.
-                            ' The old-code rows are therefore deleted only in that case. If no
-                            ' warning was set, the rows converted above and the old rows both
-                            ' stay.
-                            If strError <> "" Then
+                            ' The old-code rows are deleted whenever they were converted above,
+                            ' that is for every file older than 2.0.
+                            If versionBD < "2.0" Then
 
                                 Dim arrUpdate As String() = {"21000", "23000", "23100", "23200"}
 
