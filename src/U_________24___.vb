@@ -409,6 +409,7 @@ Module U_ИмпортИз24ОИП
                         oleDbReader.Read()
                         strReturn = oleDbReader(0).ToString
                     End If
+                    oleDbReader.Close()
                     WriterTXT(Параметры.fileProtocol,
                               "Импортировано:" & "".PadLeft(11, " ") & strReturn & " строк в таблицу " & listTab(ik), True)
                 Next
@@ -473,16 +474,18 @@ Module U_ИмпортИз24ОИП
                         " SET Договоры.ПереченьВидовИспользования =  [Текст1] & [Текст2] & [Текст3] & [Текст4] & [Текст5] & [Текст6] & [Текст7] " & " & [Текст8] & [Текст9] & [Текст10] & [Текст11] & [Текст12] & [Текст13] & [Текст14] & [Текст15] & [Текст16] & [Текст17] & [Текст18];"
                 oleDbCommand.ExecuteNonQuery()
 
-            Catch ex As MyException
+            Catch ex As Exception
                 MsgBox("Ошибка : " & vbNewLine & ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
             Finally
                 ' The temporary tables are cleared even after an error, so no rows remain for the
                 ' next run.
                 Dim comm2 As New OleDbCommand With {.Connection = oleDBConnection}
-                For ik = 0 To listTab.Count - 1
-                    comm2.CommandText = "DELETE * FROM " & listTab(ik) & ";"
-                    comm2.ExecuteNonQuery()
-                Next
+                If oleDBConnection.State = System.Data.ConnectionState.Open Then
+                    For ik = 0 To listTab.Count - 1
+                        comm2.CommandText = "DELETE * FROM " & listTab(ik) & ";"
+                        comm2.ExecuteNonQuery()
+                    Next
+                End If
             End Try
 
         End Using
