@@ -2,6 +2,7 @@ Partial Public Class frmВводПравкаДоговора
     Inherits System.Windows.Forms.Form
 
 #Region "Переменные"
+    Private ЖирныйШрифт As Font
 
 
 #End Region
@@ -46,7 +47,10 @@ Partial Public Class frmВводПравкаДоговора
             End If
 
             If K.Contains("000") Then 'Или если строка характеристики.
-                dtGrid_2.Rows(i).Cells("Наименование").Style.Font = New Font(dtGrid_2.Font, FontStyle.Bold) 'Жирный шрифт
+                If ЖирныйШрифт Is Nothing Then ЖирныйШрифт = New Font(dtGrid_2.Font, FontStyle.Bold)
+                If dtGrid_2.Rows(i).Cells("Наименование").Style.Font IsNot ЖирныйШрифт Then
+                    dtGrid_2.Rows(i).Cells("Наименование").Style.Font = ЖирныйШрифт 'Жирный шрифт
+                End If
             End If
             If K = "1170" And checkbox_ДальГа.Checked = True And CheckBox_НеЛесные.Checked = False Then
 
@@ -87,7 +91,8 @@ Partial Public Class frmВводПравкаДоговора
             ' Header rows are locked and shown in bold whatever their access flag is.
             If K.Contains("000") Then
                 dtGrid_3.Rows(i).DefaultCellStyle.BackColor = Color.LightSteelBlue
-                dtGrid_3.Rows(i).DefaultCellStyle.Font = New Font(dtGrid_3.Font, FontStyle.Bold)
+                If ЖирныйШрифт Is Nothing Then ЖирныйШрифт = New Font(dtGrid_3.Font, FontStyle.Bold)
+                If dtGrid_3.Rows(i).DefaultCellStyle.Font IsNot ЖирныйШрифт Then dtGrid_3.Rows(i).DefaultCellStyle.Font = ЖирныйШрифт
                 dtGrid_3.Rows(i).ReadOnly = True
             ElseIf doctype = False Then
                 dtGrid_3.Rows(i).DefaultCellStyle.BackColor = Color.Gainsboro
@@ -161,7 +166,8 @@ Partial Public Class frmВводПравкаДоговора
 
 
             If NAZ.Contains("000") Then 'Или если строка характеристики. ИЛИ код строки из sms
-                dtGrid_4.Rows(IND_ROW).Cells("Наименование").Style.Font = New Font(dtGrid_4.Font, FontStyle.Bold) 'Жирный шрифт
+                If ЖирныйШрифт Is Nothing Then ЖирныйШрифт = New Font(dtGrid_4.Font, FontStyle.Bold)
+                If dtGrid_4.Rows(IND_ROW).Cells("Наименование").Style.Font IsNot ЖирныйШрифт Then dtGrid_4.Rows(IND_ROW).Cells("Наименование").Style.Font = ЖирныйШрифт 'Жирный шрифт
             End If
 
 
