@@ -147,8 +147,9 @@ Public Class frmЛесопользователи
                 m_Functions.m_ИменаКолонок(dtGrid_Лесополь)
 
             Catch ex As Exception
-                ' On failure the grid keeps its previous binding, and the caller only receives
-                ' False.
+                ' On failure the grid keeps its previous binding, the error is shown and the
+                ' caller receives False.
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибки")
                 Return False
             End Try
         End Using
@@ -320,7 +321,7 @@ Public Class frmЛесопользователи
         End If
     End Sub
     Private Sub cmbox_ОПФкраткое_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbox_ОПФкраткое.SelectedIndexChanged
-        If Not IsNothing(cmbox_ОПФкраткое.SelectedItem(0).ToString) Then
+        If Not IsNothing(cmbox_ОПФкраткое.SelectedItem) Then
             ' SelectedItem is a row of Сп_ОПФ: item 0 is the short form and item 1 is the full
             ' form. "Другое" unlocks the full form, and "ФЛ" locks the legal address.
             txtbox_ОПФполное.Text = cmbox_ОПФкраткое.SelectedItem(1).ToString
@@ -474,7 +475,8 @@ Public Class frmЛесопользователи
                 m_ВидФормы()
                 m_ЗаполЛесопольз()
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибки")
+                Exit Sub
             End Try
         End Using
 
@@ -597,7 +599,7 @@ Public Class frmЛесопользователи
         For Each Row As DataRow In Параметры.ds.Tables("Лесопользователи").Rows
             If Not Row.Item("ОПФ_краткое") Is DBNull.Value Then
                 ' Users with OPF "ФЛ" are skipped. Only other users have their ИНН checked.
-                If (Row.Item("ОПФ_краткое") <> "ФЛ") And Not CheckINN(CStr(Row.Item("ИНН")), inn) Then
+                If (Row.Item("ОПФ_краткое") <> "ФЛ") AndAlso Not CheckINN(Row.Item("ИНН").ToString, inn) Then
                     count += 1
                     rslt = Row.Item("Id_LP").ToString & " - " & Row.Item("ОПФ_краткое").ToString & " - " & _
                            Row.Item("Лесопользователь").ToString & " - " & Row.Item("ИНН").ToString
@@ -613,9 +615,9 @@ Public Class frmЛесопользователи
 
     Private Sub btn_Искать_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Искать.Click
         ' An ИНН search matches the whole value. A name search matches any substring through Like
-        ' '*text*'. The text is placed into the filter as typed.
+        ' '*text*'. The text is placed into the filter with apostrophes doubled.
         Dim strFind As String = IIf(cmbox_Фильтр.SelectedItem = "ИНН", "ИНН = '{0}'", "Лесопользователь Like '*{0}*'")
-        bsGrid.Filter = String.Format(strFind, txtbox_Фильтр.Text.ToString)
+        bsGrid.Filter = String.Format(strFind, txtbox_Фильтр.Text.ToString.Replace("'", "''"))
     End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         bsGrid.Filter = ""
