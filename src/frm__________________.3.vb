@@ -70,7 +70,8 @@ Partial Public Class frmВводПравкаДоговора
                 table = IIf(IsUsage, "ОбъемыЗаготовкиДревесины", "ОбъемыЗаготовкиНеДревесины")
                 ' Substring(6) drops "chbox_", so "chbox_14000" looks up code "14000" and label
                 ' "lbl_14000".
-                index = ds.Tables(table).Rows.IndexOf(ds.Tables(table).Select(String.Format("КодВидИcпользованияЛесов='{0}'", ch.Name.Substring(6)))(0))
+                Dim foundRows() As DataRow = ds.Tables(table).Select(String.Format("КодВидИcпользованияЛесов='{0}'", ch.Name.Substring(6)))
+                index = If(foundRows.Length > 0, ds.Tables(table).Rows.IndexOf(foundRows(0)), -1)
                 If index <> -1 Then
                     If IsUsage Then
                         fillCheck = ds.Tables(table).Rows(index)("ВсегоУстВсего").ToString <> ""
