@@ -53,7 +53,7 @@ Public Class frmДобавитьСтарыйДоговор
     End Sub
 
     Private Sub cmbox_OldContracts_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbox_OldContracts.SelectedIndexChanged
-        If DirectCast(sender, ComboBox).Items.Count > 0 Then
+        If DirectCast(sender, ComboBox).Items.Count > 0 AndAlso DirectCast(sender, ComboBox).SelectedItem IsNot Nothing Then
             ' Items are indexed by column position: 0 number, 1 date, 2 basis key, 3 basis text
             ' shown here.
             txtbox_DateContract.Text = DirectCast(sender, ComboBox).SelectedItem(1)
