@@ -608,9 +608,9 @@ Module m_Control
 
             ' An empty table leaves the file with only the line written above.
             If dtTable.Rows.Count > 0 Then
-                ' Header line: nameSub, then the current time of day, then the total number of
+                ' Header line: nameSub, then the current date, then the total number of
                 ' error rows, each separated by 12 spaces.
-                s = nameSub & "".PadLeft(12, " ") & "Дата проверки: " & Now.ToShortTimeString _
+                s = nameSub & "".PadLeft(12, " ") & "Дата проверки: " & Now.ToShortDateString _
                     & "".PadLeft(12, " ") & "Всего ошибок: " & dtTable.Rows.Count.ToString
                 WriterTXT(file_ОшибокКонтроля, s, True)
                 For Each row As DataRow In dtTable.Rows

@@ -120,6 +120,7 @@ Public Class ГлавнаяТесты
             Dim файл = IO.Path.Combine(с.Папка, "Ошибки.txt")
             Assert.True(IO.File.Exists(файл))
             Assert.Contains("15-А", IO.File.ReadAllText(файл, Text.Encoding.GetEncoding(1251)))
+            Assert.Contains("Дата проверки: " & Now.ToShortDateString, IO.File.ReadAllText(файл, Text.Encoding.GetEncoding(1251)))
             Assert.True(CLng(с.Выполнить("SELECT COUNT(*) FROM с_Контроль")) > 0)
         End Using
     End Sub
