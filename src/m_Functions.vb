@@ -354,7 +354,7 @@ Module m_Functions
     ''' must stay aligned. "SqrAll" appears twice and IndexOf takes the first.
     ''' </summary>
     Public Function m_ИменаКолонок(ByRef dtGrid As DataGridView) As Boolean
-        Dim colName As New List(Of String) From {"ОПФ_краткое", "ИНН", "ЮридическийАдрес ", "НомерДоговора", "ДатаДоговора", "SqrAll",
+        Dim colName As New List(Of String) From {"ОПФ_краткое", "ИНН", "ЮридическийАдрес", "НомерДоговора", "ДатаДоговора", "SqrAll",
                                                  "Лесопользователь", "НаименованиеЛесничества", "ВидПраваПользования",
                                                   "Прекращен",
                                                  "ПереченьВидовИспользования", "SqrAll", "cntАренда", "sqrlАренда", "cntПБП",
@@ -576,7 +576,7 @@ Module m_Functions
                     ' are "?" parameters, added in the order codeSub, cdLes, cdNum (and the use
                     ' code for query2_).
                     Dim query_ = String.Format("SELECT  IIF(Sum(ВсегоУстВсего) IS NULL,0,Sum(ВсегоУстВсего)) AS Sum_ FROM ОбъемыЗаготовкиДревесины WHERE КодСубъектаРФ=? AND КодЛесничества=? AND НомерДоговора=? AND ДатаДоговора={0};", convertDate(cdDate))
-                    Dim query2_ As String = "SELECT (Sum_1+Sum_2+Sum_3+Sum_4 + Sum_5) As Smm ,Iif(ISNULL(ПлощадьУстан) is Null,0,ПлощадьУстан) As Sum_1, Iif(ISNULL(ПлощадьФакИспольз),0,ПлощадьФакИспольз) As Sum_2, Iif(ISNULL(ОбъёмУстанЕжегод),0,ОбъёмУстанЕжегод) As Sum_3, Iif(ISNULL(ФактЗаготовлено),0,ФактЗаготовлено) As Sum_4, Iif(ISNULL(ФактЗаготовленоДревесины),0,ФактЗаготовленоДревесины) As Sum_5 FROM ОбъемыЗаготовкиНеДревесины WHERE КодСубъектаРФ=? AND КодЛесничества=? AND НомерДоговора=? AND ДатаДоговора={0} AND КодВидИcпользованияЛесов=?;"
+                    Dim query2_ As String = "SELECT (Sum_1+Sum_2+Sum_3+Sum_4 + Sum_5) As Smm ,Iif(ISNULL(ПлощадьУстан),0,ПлощадьУстан) As Sum_1, Iif(ISNULL(ПлощадьФакИспольз),0,ПлощадьФакИспольз) As Sum_2, Iif(ISNULL(ОбъёмУстанЕжегод),0,ОбъёмУстанЕжегод) As Sum_3, Iif(ISNULL(ФактЗаготовлено),0,ФактЗаготовлено) As Sum_4, Iif(ISNULL(ФактЗаготовленоДревесины),0,ФактЗаготовленоДревесины) As Sum_5 FROM ОбъемыЗаготовкиНеДревесины WHERE КодСубъектаРФ=? AND КодЛесничества=? AND НомерДоговора=? AND ДатаДоговора={0} AND КодВидИcпользованияЛесов=?;"
 
                     'проверка Лесохоз
                     Dim cmd As New OleDbCommand(query_, cn)
@@ -608,8 +608,8 @@ Module m_Functions
                                 listUseInPP.Add(listUseInSpr(CInt(Strings.Mid(item, 1, 2)) - 1))
 
                             End If
-                            reader.Close()
                         End If
+                        reader.Close()
                     Next
 
                     Dim updQuery = String.Format("UPDATE Договоры SET ПереченьВидовИспользования=? WHERE КодСубъектаРФ=? AND КодЛесничества=? AND НомерДоговора=? AND ДатаДоговора={0};", convertDate(cdDate))
@@ -753,7 +753,8 @@ Module m_Functions
                 Dim reader As OleDbDataReader = cmd.ExecuteReader()
                 If reader.HasRows Then
                     Do While reader.Read()
-                        m_ВидыИспользования(reader(0).ToString(), reader(1).ToString(), reader(2).ToString(), reader(3).ToString())
+                        Dim res As String = m_ВидыИспользования(reader(0).ToString(), reader(1).ToString(), reader(2).ToString(), reader(3).ToString())
+                        If res <> "" Then MsgBox(res, MsgBoxStyle.Exclamation, "Ошибка")
                     Loop
 
                 End If
@@ -944,7 +945,7 @@ Module m_Functions
                         ' The Jet 4.0 provider reads .xls files. HDR=YES means the first sheet row
                         ' holds column names, which must match the names from GetColumns.
                         Dim connectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + Fild.FileName + ";Extended Properties=""Excel 8.0;HDR=YES;"""
-                        Dim cn2 As New OleDbConnection(connectionString) 'Подключение к Excel
+                        Using cn2 As New OleDbConnection(connectionString) 'Подключение к Excel
                         cn2.Open()
 
                         Dim sheet As String
@@ -991,9 +992,11 @@ Module m_Functions
                         cmd.ExecuteNonQuery()
                         tr.Commit()
                         cn2.Close()
+                        End Using
                     Catch ex As Exception
                         tr.Rollback()
                         MsgBox(ex.Message)
+                        Return
                     Finally
                         cn.Close()
                         cmd.Dispose()
