@@ -4,6 +4,7 @@ Partial Module L_Аналитика
 
     Public Sub L_ОбщиеСведения_СВОД(Num As Integer)
         Dim sSQL As String = ""
+        Dim NameFormOut As String = ""
         Using cnConnection As New OleDbConnection(String.Format(Параметры.strConnBD, Параметры.strBD))
             Try
                 Dim row As Integer = 13
@@ -45,7 +46,6 @@ Partial Module L_Аналитика
 
                     ДатаДоговора_Год = Year(Now) & "_" & Month(Now) & "_" & DateAndTime.Day(Now)
 
-                    Dim NameFormOut As String
 
                     ' Month and day are not zero-padded. The folder name must match the path given
                     ' in the message shown at the end.
@@ -172,7 +172,7 @@ Partial Module L_Аналитика
                 ' Error 55 is reported to the user as the output workbook being open elsewhere.
                 ' Excel is shut down only for other errors.
                 If Err.Number = 55 Then
-                    MsgBox("Файл с именем 6-ОИП_1_ОбщиеСведения.xlsx открыт. Закройте файл и повторите операцию.")
+                    MsgBox("Файл с именем " & IO.Path.GetFileName(NameFormOut) & " открыт. Закройте файл и повторите операцию.")
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
                     Call KillKillEXCEL()
