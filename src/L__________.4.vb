@@ -15,7 +15,7 @@ Partial Module L_Аналитика
             Try
                 'Объявляем переменные
                 Dim t As Integer = frmДоговоры.dtGrid.RowCount
-                If t.ToString = 0 Then
+                If t = 0 Then
                     MsgBox("Нет договоров!!!")
                     Exit Sub
                 End If

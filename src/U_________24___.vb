@@ -419,7 +419,7 @@ Module U_ИмпортИз24ОИП
             End Using
 
         Catch ex As Exception
-            MsgBox("Ошибка записи в протокол: " & ex.Message.ToString)
+            MsgBox("Ошибка записи в протокол: " & ex.Message)
         End Try
     End Sub
 

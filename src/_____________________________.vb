@@ -14,7 +14,7 @@ Partial Public Class frmВводПравкаДоговора
     ''' </summary>
     Private Sub dtGrid_2_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs) Handles dtGrid_2.RowPrePaint
         Try
-            Dim i As Integer = e.RowIndex.ToString
+            Dim i As Integer = e.RowIndex
             Dim doctype As Boolean = False
             Dim K As String = ""
             doctype = dtGrid_2.Rows(i).Cells("Доступ").Value
@@ -82,7 +82,7 @@ Partial Public Class frmВводПравкаДоговора
 #Region "rowprepaint"
     Private Sub dtGrid_3_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs) Handles dtGrid_3.RowPrePaint
         Try
-            Dim i As Integer = e.RowIndex.ToString
+            Dim i As Integer = e.RowIndex
             Dim doctype As Boolean = False
             Dim K As String = ""
             doctype = dtGrid_3.Rows(i).Cells("Доступ").Value

@@ -383,12 +383,12 @@ Public Class frmЛесопользователи
                 Exit Try
             End If
             If cmbox_ОПФкраткое.Text <> "ФЛ" Then
-                If Trim(txtbox_ИНН.Text.ToString).Length = 0 Then
+                If Trim(txtbox_ИНН.Text).Length = 0 Then
                     strError = "ИНН не может быть пустым. Исправьте!"
                     Exit Try
                 End If
             End If
-            If cmbox_ОПФкраткое.Text = "Другое" And Trim(txtbox_ОПФполное.Text.ToString) = "" Then
+            If cmbox_ОПФкраткое.Text = "Другое" And Trim(txtbox_ОПФполное.Text) = "" Then
                 strError = "Если в списка [ОПФ краткое] выбрано 'Другое', то в поле [ОПФ полное] обязательно должно быть что-то введено!"
                 Exit Try
             End If
@@ -397,12 +397,12 @@ Public Class frmЛесопользователи
                 Exit Try
             End If
             ' This check applies to every OPF, ФЛ included.
-            If Trim(txtbox_ОПФполное.Text.ToString) = "" Or Trim(txtbox_ФактАдрес.Text.ToString) = "" Or Trim(txtbox_ИНН.Text.ToString) = "" Then
+            If Trim(txtbox_ОПФполное.Text) = "" Or Trim(txtbox_ФактАдрес.Text) = "" Or Trim(txtbox_ИНН.Text) = "" Then
                 strError = "Все поля обязательны для заполнения!"
                 Exit Try
             End If
             ''--Проверка на то, что таких данных в РеестрЛесопользователей еще нет.
-            Dim dv As String = Параметры.codeSub & IIf(cdLes = "*", "00", cdLes) & txtbox_ИНН.Text.ToString
+            Dim dv As String = Параметры.codeSub & IIf(cdLes = "*", "00", cdLes) & txtbox_ИНН.Text
             Dim foundRws = Параметры.ds.Tables("Лесопользователи").AsEnumerable() _
                            .Select(Function(r, i) New With {.Row = r, .Index = i}) _
                            .Where(Function(x) x.Row.Field(Of String)("Id_LP") = dv)
@@ -416,7 +416,7 @@ Public Class frmЛесопользователи
                 End If
             End If
         Catch ex As Exception
-            strError = ex.Message.ToString
+            strError = ex.Message
         Finally
             If strError <> "" Then MsgBox(strError, vbExclamation, "Ошибки")
             ' The result is set in Finally, so validation failures and exceptions both end in one
@@ -526,7 +526,7 @@ Public Class frmЛесопользователи
                                        Trim(txtbox_ЮрАдрес.Text),
                                        Trim(txtbox_ФактАдрес.Text),
                                        Trim(txtbox_ИНН.Text),
-                                       Trim(cmbox_ОПФкраткое.Text.ToString),
+                                       Trim(cmbox_ОПФкраткое.Text),
                                        Trim(txtbox_ОПФполное.Text))
 
                     oleCmd.ExecuteNonQuery()
@@ -548,7 +548,7 @@ Public Class frmЛесопользователи
                                            Trim(txtbox_ЮрАдрес.Text),
                                            Trim(txtbox_ФактАдрес.Text),
                                            Trim(txtbox_ИНН.Text),
-                                           Trim(cmbox_ОПФкраткое.Text.ToString),
+                                           Trim(cmbox_ОПФкраткое.Text),
                                            Trim(txtbox_ОПФполное.Text),
                                            dtGrid_Лесополь.SelectedRows(0).Cells("Id_LP").Value.ToString)
                         oleCmd.ExecuteNonQuery()
@@ -563,7 +563,7 @@ Public Class frmЛесопользователи
                                            Trim(txtbox_ЮрАдрес.Text),
                                            Trim(txtbox_ФактАдрес.Text),
                                            Trim(txtbox_ИНН.Text),
-                                           Trim(cmbox_ОПФкраткое.Text.ToString),
+                                           Trim(cmbox_ОПФкраткое.Text),
                                            Trim(txtbox_ОПФполное.Text),
                                            dtGrid_Лесополь.SelectedRows(0).Cells("Id_LP").Value.ToString)
                         oleCmd.ExecuteNonQuery()
@@ -617,7 +617,7 @@ Public Class frmЛесопользователи
         ' An ИНН search matches the whole value. A name search matches any substring through Like
         ' '*text*'. The text is placed into the filter with apostrophes doubled.
         Dim strFind As String = IIf(cmbox_Фильтр.SelectedItem = "ИНН", "ИНН = '{0}'", "Лесопользователь Like '*{0}*'")
-        bsGrid.Filter = String.Format(strFind, txtbox_Фильтр.Text.ToString.Replace("'", "''"))
+        bsGrid.Filter = String.Format(strFind, txtbox_Фильтр.Text.Replace("'", "''"))
     End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         bsGrid.Filter = ""
@@ -809,14 +809,14 @@ Public Class frmЛесопользователи
                     Next
                     m_ВзятьДанные()
                 Catch ex As Exception
-                    Return ex.Message.ToString
+                    Return ex.Message
                 Finally
                     oleDbConn.Close()
                 End Try
             End Using
             Return ""
         Catch ex As Exception
-            Return ex.Message.ToString
+            Return ex.Message
         End Try
     End Function
     Private Sub btn_ПроверитьПовторИНН_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ПроверитьПовторИНН.Click
@@ -869,7 +869,7 @@ Public Class frmЛесопользователи
     Private Sub cmbox_ОПФкраткое_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbox_ОПФкраткое.TextChanged
         ' A short OPF that is not in the list may be typed only after "Другое" unlocks the full
         ' form. Otherwise the selection resets to the first item.
-        If cmbox_ОПФкраткое.FindStringExact(cmbox_ОПФкраткое.Text.ToString) = -1 And Not txtbox_ОПФполное.Enabled Then
+        If cmbox_ОПФкраткое.FindStringExact(cmbox_ОПФкраткое.Text) = -1 And Not txtbox_ОПФполное.Enabled Then
             MsgBox("Чтобы ввести новое ОПФ сначала выбирете из списка Другое, а потом уже вводите ОПФ краткое и ОПФ полное.")
             cmbox_ОПФкраткое.SelectedIndex = 0
         End If

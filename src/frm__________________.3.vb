@@ -103,7 +103,7 @@ Partial Public Class frmВводПравкаДоговора
             Next
             Return ""
         Catch ex As Exception
-            Return ex.Message.ToString
+            Return ex.Message
         End Try
     End Function
 
@@ -319,7 +319,7 @@ Partial Public Class frmВводПравкаДоговора
                 End If
             End If
         Catch ex As Exception
-            MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, "Ошибка при изменении списка ВидПользования")
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибка при изменении списка ВидПользования")
         End Try
 
     End Sub

@@ -96,7 +96,7 @@ Public Class frmДоговоры
                     End If
                 Next
             Catch ex As Exception
-                MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Ошибка при удалении договора")
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Ошибка при удалении договора")
             Finally
                 conBD.Close()
             End Try

@@ -637,7 +637,7 @@ Module m_Control
 
             Return ""
         Catch ex As Exception
-            Return ex.Message.ToString
+            Return ex.Message
         Finally
             Cursor.Current = Cursors.Default
         End Try

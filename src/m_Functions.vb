@@ -548,7 +548,7 @@ Module m_Functions
             cn.Close()
             Return dt_rNum.Rows.Count()
         Catch exp As Exception
-            MsgBox(exp.Message.ToString(), MsgBoxStyle.Exclamation, "Ошибка при проверке ИНН")
+            MsgBox(exp.Message, MsgBoxStyle.Exclamation, "Ошибка при проверке ИНН")
             Return 0
         Finally
             If cn IsNot Nothing Then
