@@ -28,7 +28,7 @@ Partial Module L_Аналитика
                 Dim xlFile As String, NewPath As String
                 Dim listFiles As List(Of String) = New List(Of String) From {"6_Объемы работ_Договоры_субъект"}
                 ' The sheet order here fixes which query and which ListRows entry each sheet uses.
-                Dim ListListList As List(Of String) = New List(Of String) From {"Объемы работ_охрана,защита",
+                Dim ListSheets As List(Of String) = New List(Of String) From {"Объемы работ_охрана,защита",
                     "Объемы работ_воспроизводство", "Объемы работ_уход за лесами"}
                 ' This gives one row per contract. Each activity code becomes its own columns:
                 ' planned annual volume, actual completion and cost. A contract with no entry for
@@ -305,9 +305,8 @@ Partial Module L_Аналитика
                      & " GROUP BY Словарь_Лесничеств.НаименованиеЛесничества, Договоры.НомерДоговора, " _
                      & "Договоры.ДатаДоговора, РеестрЛесопользователей.ИНН, РеестрЛесопользователей.ОПФ_краткое, " _
                      & "РеестрЛесопользователей.Лесопользователь, Сп_ВидПраваПользования.ВидПраваПользования "
-                Dim ListListListListList As List(Of String) = New List(Of String) From {strListLes, strListLesZashitu, strListLesProchee}
+                Dim ListSql As List(Of String) = New List(Of String) From {strListLes, strListLesZashitu, strListLesProchee}
                 Dim strListLesSort As String = ""
-                Dim ListListListListListList As List(Of String) = New List(Of String) From {strListLes, strListLesZashitu, strListLesProchee}
                 ' These values are matched by index to the sheet names and the queries. Each one
                 ' is passed as the last argument to the formatting, bold, grid and signature
                 ' calls, and the signature gets the value minus 5. Adding a sheet needs an entry
@@ -378,25 +377,25 @@ Partial Module L_Аналитика
                         ' this path, neither old nor new.
                         If Dir(NewFile) <> "" Then Kill(NewFile)
                         myWB = myExcel.Workbooks.Open(filename:=xlFile)
-                        For ii As Integer = 0 To ListListList.Count - 1
+                        For ii As Integer = 0 To ListSheets.Count - 1
                             ' Row 12 is where data starts on every sheet. The grid call below also
                             ' hard-codes 12 as its start row, so change both together.
                             iRow = 12
                             ' Each sheet name must match a sheet in the template exactly. Index ii
                             ' ties this sheet to its query and to its entry in ListRows.
-                            myWS = myExcel.ActiveWorkbook.Sheets(ListListList(ii))
+                            myWS = myExcel.ActiveWorkbook.Sheets(ListSheets(ii))
                             myWS.Select()
                             myWS.cells(2, 4).value = strYear
                             myWS.cells(3, 4).value = strSubjectRF
                             ' ORDER BY is appended here, which is why the query strings end right
                             ' after GROUP BY.
-                            Sql = ListListListListList(ii) & " ORDER BY Словарь_Лесничеств.НаименованиеЛесничества, Договоры.ДатаДоговора;"
+                            Sql = ListSql(ii) & " ORDER BY Словарь_Лесничеств.НаименованиеЛесничества, Договоры.ДатаДоговора;"
                             ' The progress form is shown again for each sheet, and its label names
                             ' the file and sheet being filled.
                             L_Выполнение_ПБ.Show()
                             ' Len - 8 on the same 31-character name keeps 23 characters: "6_Объемы
                             ' работ_Договоры".
-                            L_Выполнение_ПБ.LabelFile.Text = "Заполнение файла " & Left(listFiles(i), Len(listFiles(i)) - 8) & vbNewLine & "Лист " & ListListList(ii)
+                            L_Выполнение_ПБ.LabelFile.Text = "Заполнение файла " & Left(listFiles(i), Len(listFiles(i)) - 8) & vbNewLine & "Лист " & ListSheets(ii)
                             Call CFRXLOut(myWS, Sql, iRow, 1)
                             ' This runs the same query a second time only to count its rows. That
                             ' count sets where the totals row, the grid and the signature go. The
@@ -413,7 +412,7 @@ Partial Module L_Аналитика
                             ' at the first "Sum(" and ends before " GROUP BY", so it drops the
                             ' leading column list and the trailing GROUP BY text. The seven leading
                             ' columns are replaced by the label and blank columns.
-                            Sql = "SELECT 'Итого ' AS В1, '' as D2, '' as D3, '' as D4, '' as D5, '' as D6, '' as D7, " & Mid(ListListListListList(ii), InStr(ListListListListList(ii), "Sum("), InStr(ListListListListList(ii), " GROUP BY") - InStr(ListListListListList(ii), "Sum("))
+                            Sql = "SELECT 'Итого ' AS В1, '' as D2, '' as D3, '' as D4, '' as D5, '' as D6, '' as D7, " & Mid(ListSql(ii), InStr(ListSql(ii), "Sum("), InStr(ListSql(ii), " GROUP BY") - InStr(ListSql(ii), "Sum("))
                             ' The totals row sits directly under the data. When the query returns
                             ' no rows it lands on row 12, the first data row.
                             Call CFRXLOut(myWS, Sql, iRow + iCount, 1)
@@ -433,7 +432,7 @@ Partial Module L_Аналитика
                         Next
                         ' The first sheet is activated so the saved workbook opens on it, not on
                         ' the last sheet filled.
-                        myExcel.ActiveWorkbook.Sheets(ListListList(0)).select()
+                        myExcel.ActiveWorkbook.Sheets(ListSheets(0)).select()
                         L_Выполнение_ПБ.LabelFile.Text = "Сохранение файла " & Left(listFiles(i), Len(listFiles(i)) - 8)
                         myExcel.ActiveWorkbook.SaveAs(NewFile)
                         ' After SaveAs the open workbook is the new file, so closing without
