@@ -558,7 +558,7 @@ Partial Module L_Аналитика
                     Next
 
                     ' Excel is quit here on success; on error the handler quits it (error 55) or
-                    ' calls KillKillEXCEL.
+                    ' calls KillEXCEL.
                     MyEXCEL.quit()
                     MyEXCEL = Nothing
                     cn.Close()
@@ -568,13 +568,13 @@ Partial Module L_Аналитика
                 End If
             Catch ex As Exception
                 ' Error 55 is reported as the output workbook being open. Any other error is shown
-                ' with its number and KillKillEXCEL is called; on error 55 only this run's Excel is quit.
+                ' with its number and KillEXCEL is called; on error 55 only this run's Excel is quit.
                 If Err.Number = 55 Then
                     MsgBox("Файл с именем " & IO.Path.GetFileName(str_файл) & " открыт. Закройте файл и повторите операцию.")
                     If MyEXCEL IsNot Nothing Then MyEXCEL.quit()
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
-                    Call KillKillEXCEL()
+                    Call KillEXCEL()
                 End If
                 cn.Close()
 

@@ -208,7 +208,7 @@ Partial Module L_Аналитика
                     Next
 
                     ' Excel is quit here on the success path. On errors the Catch block quits it
-                    ' (error 55) or calls KillKillEXCEL.
+                    ' (error 55) or calls KillEXCEL.
                     XL.quit
                     XL = Nothing
                     CN.Close()
@@ -227,7 +227,7 @@ Partial Module L_Аналитика
                     If XL IsNot Nothing Then XL.quit()
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
-                    KillKillEXCEL()
+                    KillEXCEL()
                 End If
                 ' The connection is also disposed by the enclosing Using, so this is not the only
                 ' release.

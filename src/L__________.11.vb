@@ -207,7 +207,7 @@ Partial Module L_Аналитика
                     If objExcel IsNot Nothing Then objExcel.quit()
                 Else
                     MsgBox(Err.Number & ": " + ex.Message)
-                    KillKillEXCEL()
+                    KillEXCEL()
                 End If
                 connect.Close()
                 Exit Sub

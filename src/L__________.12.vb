@@ -877,14 +877,14 @@ Partial Module L_Аналитика
                 Exit Sub
             Catch ex As Exception
                 ' Error 55 is reported as an open output file, and only this run's Excel is quit.
-                ' Any other error is shown with its number, and KillKillEXCEL is called.
+                ' Any other error is shown with its number, and KillEXCEL is called.
                 If Err().Number = 55 Then
 
                     MsgBox("Файл с именем " & IO.Path.GetFileName(ПутьОтчета) & " открыт. Закройте файл и повторите операцию.")
                     If oApp IsNot Nothing Then oApp.quit()
                 Else
                     MsgBox(Err().Number & ": " & ex.Message)
-                    KillKillEXCEL()
+                    KillEXCEL()
                 End If
                 ' The connection is closed on error too. Using disposes it in any case.
                 cn.Close()

@@ -393,13 +393,13 @@ Partial Module L_Аналитика
                 End If
             Catch ex As Exception
                 ' Error 55 shows the open-file message and quits only this run's Excel. All other
-                ' errors also call KillKillEXCEL.
+                ' errors also call KillEXCEL.
                 If Err.Number = 55 Then
                     MsgBox("Файл с именем " & IO.Path.GetFileName(fileName) & " открыт. Закройте файл и повторите операцию.")
                     If XL IsNot Nothing Then XL.quit()
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
-                    KillKillEXCEL()
+                    KillEXCEL()
                 End If
                 conn.Close()
                 L_Выполнение_ПБ.Close()

@@ -394,14 +394,14 @@ Partial Module L_Аналитика
                 MsgBox("Отчёт по договору сохранён в папку " & dirName)
             Catch ex As Exception
                 ' Error 55 is reported as the report file being open, and only this run's Excel
-                ' is quit. Any other error shows its number and message, and KillKillEXCEL is
+                ' is quit. Any other error shows its number and message, and KillEXCEL is
                 ' called.
                 If Err.Number = 55 Then
                     MsgBox("Файл с именем Отчёт_по_договору.xlsx открыт. Закройте файл и повторите операцию.")
                     If myExcel IsNot Nothing Then myExcel.quit()
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
-                    Call KillKillEXCEL()
+                    Call KillEXCEL()
                 End If
                 conn.Close()
                 L_Выполнение_ПБ.Close()

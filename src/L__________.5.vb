@@ -175,7 +175,7 @@ Partial Module L_Аналитика
                     MsgBox("Файл с именем " & IO.Path.GetFileName(NameFormOut) & " открыт. Закройте файл и повторите операцию.")
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
-                    Call KillKillEXCEL()
+                    Call KillEXCEL()
                 End If
                 cnConnection.Close()
             End Try

@@ -248,9 +248,9 @@ Partial Module L_Аналитика
 
             Catch ex As Exception
                 ' Any failure from the database, Excel or the file system ends the whole report
-                ' here after a message. A workbook not yet saved is lost, and KillKillEXCEL is
+                ' here after a message. A workbook not yet saved is lost, and KillEXCEL is
                 ' called after the connection is closed.
-                MsgBox(ex.Message) : dbConnection.Close() : KillKillEXCEL()
+                MsgBox(ex.Message) : dbConnection.Close() : KillEXCEL()
             End Try
         End Using
     End Sub

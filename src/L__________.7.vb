@@ -451,10 +451,10 @@ Partial Module L_Аналитика
                 End If
             Catch ex As Exception
                 ' On any failure the Excel instance is not quit by the code above. The connection
-                ' is closed here and KillKillEXCEL is called.
+                ' is closed here and KillEXCEL is called.
                 MsgBox(ex.Message)
                 cnBASE.Close()
-                Call KillKillEXCEL()
+                Call KillEXCEL()
             End Try
         End Using
     End Sub

@@ -144,7 +144,7 @@ Module L_Аналитика
             Catch ex As Exception
                 MsgBox(ex.Message)
                 con.Close()
-                KillKillEXCEL()
+                KillEXCEL()
             End Try
         End Using
     End Sub

@@ -279,7 +279,7 @@ Partial Module L_Аналитика
                 End If
             Catch ex As System.Exception
                 ' Error 55 is treated as the output file being open elsewhere. That case shows a
-                ' message and does not call KillKillEXCEL.
+                ' message and does not call KillEXCEL.
                 If Err.Number = 55 Then
                     Call MsgBox("Файл с именем " & System.IO.Path.GetFileName(fullname) & " открыт. Закройте файл и повторите операцию.")
                     If oApplication IsNot Nothing Then oApplication.quit
@@ -287,7 +287,7 @@ Partial Module L_Аналитика
 
                 Else
                     Call MsgBox(Err.Number & ": " & ex.Message)
-                    Call KillKillEXCEL()
+                    Call KillEXCEL()
                 End If
                 ' The connection is closed here on the error path. The Using block also disposes
                 ' it.

@@ -257,7 +257,7 @@ Partial Module L_Аналитика
                     If objExcel IsNot Nothing Then objExcel.quit()
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
-                    KillKillEXCEL()
+                    KillEXCEL()
                 End If
 
                 cn.Close()

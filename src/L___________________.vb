@@ -106,11 +106,11 @@ Public Sub Выгрузить_Excel(ByVal myName As String, ByVal mySQL As Strin
         objQ = Nothing
         objWs = Nothing
         objEx = Nothing
-        KillKillEXCEL()
+        KillEXCEL()
     Catch ex As Exception
         MsgBox(ex.Message)
         objEx = Nothing
-        KillKillEXCEL()
+        KillEXCEL()
     End Try
 End Sub
 End Module

@@ -49,7 +49,7 @@ Module L_program
 #End Region
 
 #Region "Убиваем Excel"
-    Public Sub KillKillEXCEL()
+    Public Sub KillEXCEL()
         Dim processes() As Process
         ' Ends every process named Excel, including workbooks the user opened outside this
         ' program, and any unsaved work is lost.

@@ -97,7 +97,7 @@ Partial Module L_Аналитика
                 conn.Close()
                 ' This runs only on failure. The success path closes Excel itself with quit.
                 L_Выполнение_ПБ.Close()
-                KillKillEXCEL()
+                KillEXCEL()
             End Try
         End Using
     End Sub
@@ -179,8 +179,8 @@ Partial Module L_Аналитика
                     MsgBox("Файл с именем РеестрЛесопользователей.xlsx открыт. Закройте файл и повторите операцию.")
                 Else
                     MsgBox(Err.Number & ": " & ex.Message)
-                    ' Here KillKillEXCEL is called only for errors other than 55.
-                    KillKillEXCEL()
+                    ' Here KillEXCEL is called only for errors other than 55.
+                    KillEXCEL()
                 End If
                 conn.Close()
                 L_Выполнение_ПБ.Close()

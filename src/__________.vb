@@ -253,11 +253,11 @@ Partial Module L_Аналитика
 
             Catch ex As Exception
                 ' On any failure, the Excel quit, connection close and progress-form close at the
-                ' end of the Try are skipped. Only the connection close and KillKillEXCEL run
+                ' end of the Try are skipped. Only the connection close and KillEXCEL run
                 ' here.
                 MsgBox(ex.Message)
                 conn.Close()
-                Call KillKillEXCEL()
+                Call KillEXCEL()
             End Try
         End Using
     End Sub
