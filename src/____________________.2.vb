@@ -1,4 +1,0 @@
-Partial Public Class frmВводПравкаДоговора
-    Inherits System.Windows.Forms.Form
-
-End Class
