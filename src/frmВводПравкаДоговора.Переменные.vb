@@ -157,6 +157,8 @@ Partial Public Class frmВводПравкаДоговора
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        ' One bold font for the header rows of every section grid (they all take the form's font).
+        ЖирныйШрифт = New Font(dtGrid_2.Font, FontStyle.Bold)
     End Sub
 
     'Форма переопределяет dispose для очистки списка компонентов.

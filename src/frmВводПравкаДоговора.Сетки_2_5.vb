@@ -2,7 +2,7 @@ Partial Public Class frmВводПравкаДоговора
     Inherits System.Windows.Forms.Form
 
 #Region "Переменные"
-    Private ЖирныйШрифт As Font
+    Private ReadOnly ЖирныйШрифт As Font
 
 
 #End Region
@@ -47,7 +47,6 @@ Partial Public Class frmВводПравкаДоговора
             End If
 
             If K.Contains("000") Then 'Или если строка характеристики.
-                If ЖирныйШрифт Is Nothing Then ЖирныйШрифт = New Font(dtGrid_2.Font, FontStyle.Bold)
                 If dtGrid_2.Rows(i).Cells("Наименование").Style.Font IsNot ЖирныйШрифт Then
                     dtGrid_2.Rows(i).Cells("Наименование").Style.Font = ЖирныйШрифт 'Жирный шрифт
                 End If
@@ -91,7 +90,6 @@ Partial Public Class frmВводПравкаДоговора
             ' Header rows are locked and shown in bold whatever their access flag is.
             If K.Contains("000") Then
                 dtGrid_3.Rows(i).DefaultCellStyle.BackColor = Color.LightSteelBlue
-                If ЖирныйШрифт Is Nothing Then ЖирныйШрифт = New Font(dtGrid_3.Font, FontStyle.Bold)
                 If dtGrid_3.Rows(i).DefaultCellStyle.Font IsNot ЖирныйШрифт Then dtGrid_3.Rows(i).DefaultCellStyle.Font = ЖирныйШрифт
                 dtGrid_3.Rows(i).ReadOnly = True
             ElseIf doctype = False Then
@@ -166,7 +164,6 @@ Partial Public Class frmВводПравкаДоговора
 
 
             If NAZ.Contains("000") Then 'Или если строка характеристики. ИЛИ код строки из sms
-                If ЖирныйШрифт Is Nothing Then ЖирныйШрифт = New Font(dtGrid_4.Font, FontStyle.Bold)
                 If dtGrid_4.Rows(IND_ROW).Cells("Наименование").Style.Font IsNot ЖирныйШрифт Then dtGrid_4.Rows(IND_ROW).Cells("Наименование").Style.Font = ЖирныйШрифт 'Жирный шрифт
             End If
 

@@ -17,7 +17,6 @@ Partial Public Class frmВводПравкаДоговора
             ' whatever the access flag says.
             If sZP1.Contains("0000") Then
                 sender.Rows(i).DefaultCellStyle.BackColor = Color.LightSteelBlue
-                If ЖирныйШрифт Is Nothing Then ЖирныйШрифт = New Font(dtGrid_6.Font, FontStyle.Bold)
                 If sender.Rows(i).DefaultCellStyle.Font IsNot ЖирныйШрифт Then sender.Rows(i).DefaultCellStyle.Font = ЖирныйШрифт
                 sender.Rows(i).ReadOnly = True
 
