@@ -18,47 +18,48 @@ Public Class frmСтатистика
     ''' <summary>
     ''' Builds one row per forest district of the region, or only the district in Параметры.codeLes
     ''' when it is not "*". The UNION adds one summary row named 'ПО СУБЪЕКТУ' with code '00'. Each
-    ''' pair of subqueries gives the count and the area sum for one right type code, '1' to '5'. A
+    ''' pair of subqueries gives the count and the area sum of the region's agreements for one
+    ''' right type code, '1' to '5'. A
     ''' district with no agreements of a type gets Null there, not 0. Areas are rounded to 5
     ''' decimals, so 12.3456789 shows as 12.34568.
     ''' </summary>
     Private queryData As String = "SELECT SL.НаименованиеЛесничества, SL.КодЛесничества, " &
                                     "(SELECT Count(D.НомерДоговора) AS [Count-НомерДоговора] " &
                                      "FROM Договоры AS D " &
-                                     "GROUP BY D.КодЛесничества, D.КодВидПраваПользования " &
-                                    "HAVING D.КодВидПраваПользования='1' AND SL.КодЛесничества= D.КодЛесничества) AS cntАренда, " &
+                                     "GROUP BY D.КодСубъектаРФ, D.КодЛесничества, D.КодВидПраваПользования " &
+                                    "HAVING D.КодВидПраваПользования='1' AND SL.КодЛесничества= D.КодЛесничества AND SL.КодСубъектаРФ= D.КодСубъектаРФ) AS cntАренда, " &
                                     "(SELECT Round(Sum(D.SqrAll),5) AS SqrАренда " &
                                     "FROM Договоры AS D " &
-                                    "GROUP BY D.КодЛесничества, D.КодВидПраваПользования " &
-                                    "HAVING D.КодВидПраваПользования='1' AND SL.КодЛесничества= D.КодЛесничества) AS sqrlАренда, " &
+                                    "GROUP BY D.КодСубъектаРФ, D.КодЛесничества, D.КодВидПраваПользования " &
+                                    "HAVING D.КодВидПраваПользования='1' AND SL.КодЛесничества= D.КодЛесничества AND SL.КодСубъектаРФ= D.КодСубъектаРФ) AS sqrlАренда, " &
                                      "(SELECT Count(D.НомерДоговора) AS [Count-НомерДоговора] FROM Договоры AS D " &
-                                     "GROUP BY D.КодЛесничества, D.КодВидПраваПользования " &
-                                    "HAVING D.КодВидПраваПользования='2' AND SL.КодЛесничества= D.КодЛесничества) AS cntПБП, " &
+                                     "GROUP BY D.КодСубъектаРФ, D.КодЛесничества, D.КодВидПраваПользования " &
+                                    "HAVING D.КодВидПраваПользования='2' AND SL.КодЛесничества= D.КодЛесничества AND SL.КодСубъектаРФ= D.КодСубъектаРФ) AS cntПБП, " &
                                      "(SELECT Round(Sum(D.SqrAll),5) AS SqrАренда " &
                                        "FROM Договоры AS D " &
-                                     "GROUP BY D.КодЛесничества, D.КодВидПраваПользования " &
-                                     "HAVING D.КодВидПраваПользования='2' AND SL.КодЛесничества= D.КодЛесничества) AS sqrlПБП, " &
+                                     "GROUP BY D.КодСубъектаРФ, D.КодЛесничества, D.КодВидПраваПользования " &
+                                     "HAVING D.КодВидПраваПользования='2' AND SL.КодЛесничества= D.КодЛесничества AND SL.КодСубъектаРФ= D.КодСубъектаРФ) AS sqrlПБП, " &
                                      "(SELECT Count(D.НомерДоговора) AS [Count-НомерДоговора] FROM Договоры AS D " &
-                                     "GROUP BY D.КодЛесничества, D.КодВидПраваПользования " &
-                                     "HAVING D.КодВидПраваПользования='3' AND SL.КодЛесничества= D.КодЛесничества) AS cntБП, " &
+                                     "GROUP BY D.КодСубъектаРФ, D.КодЛесничества, D.КодВидПраваПользования " &
+                                     "HAVING D.КодВидПраваПользования='3' AND SL.КодЛесничества= D.КодЛесничества AND SL.КодСубъектаРФ= D.КодСубъектаРФ) AS cntБП, " &
                                      "(SELECT Round(Sum(D.SqrAll),5) AS SqrАренда " &
                                      "FROM Договоры AS D " &
-                                     "GROUP BY D.КодЛесничества, D.КодВидПраваПользования " &
-                                     "HAVING D.КодВидПраваПользования='3' AND SL.КодЛесничества= D.КодЛесничества) AS sqrlБП, " &
+                                     "GROUP BY D.КодСубъектаРФ, D.КодЛесничества, D.КодВидПраваПользования " &
+                                     "HAVING D.КодВидПраваПользования='3' AND SL.КодЛесничества= D.КодЛесничества AND SL.КодСубъектаРФ= D.КодСубъектаРФ) AS sqrlБП, " &
                                      "(SELECT Count(D.НомерДоговора) AS [Count-НомерДоговора] FROM Договоры AS D " &
-                                     "GROUP BY D.КодЛесничества, D.КодВидПраваПользования " &
-                                     "HAVING D.КодВидПраваПользования='4' AND SL.КодЛесничества= D.КодЛесничества) AS cntС, " &
+                                     "GROUP BY D.КодСубъектаРФ, D.КодЛесничества, D.КодВидПраваПользования " &
+                                     "HAVING D.КодВидПраваПользования='4' AND SL.КодЛесничества= D.КодЛесничества AND SL.КодСубъектаРФ= D.КодСубъектаРФ) AS cntС, " &
                                      "(SELECT Round(Sum(D.SqrAll),5) AS SqrАренда " &
                                      "FROM Договоры AS D " &
-                                     "GROUP BY D.КодЛесничества, D.КодВидПраваПользования " &
-                                     "HAVING D.КодВидПраваПользования='4' AND SL.КодЛесничества= D.КодЛесничества) AS sqrlС, " &
+                                     "GROUP BY D.КодСубъектаРФ, D.КодЛесничества, D.КодВидПраваПользования " &
+                                     "HAVING D.КодВидПраваПользования='4' AND SL.КодЛесничества= D.КодЛесничества AND SL.КодСубъектаРФ= D.КодСубъектаРФ) AS sqrlС, " &
                                      "(SELECT Count(D.НомерДоговора) AS [Count-НомерДоговора] FROM Договоры AS D " &
-                                     "GROUP BY D.КодЛесничества, D.КодВидПраваПользования " &
-                                     "HAVING D.КодВидПраваПользования='5' AND SL.КодЛесничества= D.КодЛесничества) AS cntПС, " &
+                                     "GROUP BY D.КодСубъектаРФ, D.КодЛесничества, D.КодВидПраваПользования " &
+                                     "HAVING D.КодВидПраваПользования='5' AND SL.КодЛесничества= D.КодЛесничества AND SL.КодСубъектаРФ= D.КодСубъектаРФ) AS cntПС, " &
                                      "(SELECT Round(Sum(D.SqrAll),5) AS SqrАренда " &
                                      "FROM Договоры AS D " &
-                                     "GROUP BY D.КодЛесничества, D.КодВидПраваПользования " &
-                                     "HAVING D.КодВидПраваПользования='5' AND SL.КодЛесничества= D.КодЛесничества) AS sqrlПС " &
+                                     "GROUP BY D.КодСубъектаРФ, D.КодЛесничества, D.КодВидПраваПользования " &
+                                     "HAVING D.КодВидПраваПользования='5' AND SL.КодЛесничества= D.КодЛесничества AND SL.КодСубъектаРФ= D.КодСубъектаРФ) AS sqrlПС " &
                                    "FROM Словарь_Лесничеств AS SL " &
                                    "WHERE (((SL.КодСубъектаРФ)=?)" &
                                    IIf(Параметры.codeLes <> "*", " AND ((SL.КодЛесничества)=?)", "") &
@@ -68,48 +69,48 @@ Public Class frmСтатистика
                                    "(SELECT Count(D.НомерДоговора) AS [Count-НомерДоговора] " &
                                    "FROM Договоры AS D " &
                                    "GROUP BY D.КодСубъектаРФ, D.КодВидПраваПользования " &
-                                   "HAVING D.КодВидПраваПользования='1') AS cntАренда, " &
+                                   "HAVING D.КодВидПраваПользования='1' AND D.КодСубъектаРФ= SL.КодСубъектаРФ) AS cntАренда, " &
                                     " (SELECT Round(Sum(D.SqrAll),5) AS SqrАренда " &
                                    "FROM Договоры AS D " &
                                    "GROUP BY D.КодСубъектаРФ, D.КодВидПраваПользования " &
-                                   "HAVING D.КодВидПраваПользования='1') AS sqrlАренда, " &
+                                   "HAVING D.КодВидПраваПользования='1' AND D.КодСубъектаРФ= SL.КодСубъектаРФ) AS sqrlАренда, " &
                                    "(SELECT Count(D.НомерДоговора) AS [Count-НомерДоговора] " &
                                    "FROM Договоры AS D " &
                                    "GROUP BY D.КодСубъектаРФ, D.КодВидПраваПользования " &
-                                   "HAVING D.КодВидПраваПользования='2') AS cntПБП, " &
+                                   "HAVING D.КодВидПраваПользования='2' AND D.КодСубъектаРФ= SL.КодСубъектаРФ) AS cntПБП, " &
                                    "(SELECT Round(Sum(D.SqrAll),5) AS SqrАренда " &
                                    "FROM Договоры AS D " &
                                    "GROUP BY D.КодСубъектаРФ, D.КодВидПраваПользования " &
-                                   "HAVING D.КодВидПраваПользования='2' ) AS sqrlПБП, " &
+                                   "HAVING D.КодВидПраваПользования='2' AND D.КодСубъектаРФ= SL.КодСубъектаРФ) AS sqrlПБП, " &
                                    "(SELECT Count(D.НомерДоговора) AS [Count-НомерДоговора] " &
                                    "FROM Договоры AS D " &
                                    "GROUP BY D.КодСубъектаРФ, D.КодВидПраваПользования " &
-                                   "HAVING D.КодВидПраваПользования='3') AS cntБП, " &
+                                   "HAVING D.КодВидПраваПользования='3' AND D.КодСубъектаРФ= SL.КодСубъектаРФ) AS cntБП, " &
                                    "(SELECT Round(Sum(D.SqrAll),5) AS SqrАренда " &
                                    "FROM Договоры AS D " &
                                    "GROUP BY D.КодСубъектаРФ, D.КодВидПраваПользования " &
-                                   "HAVING D.КодВидПраваПользования='3') AS sqrlБП, " &
+                                   "HAVING D.КодВидПраваПользования='3' AND D.КодСубъектаРФ= SL.КодСубъектаРФ) AS sqrlБП, " &
                                    "(SELECT Count(D.НомерДоговора) AS [Count-НомерДоговора] " &
                                    "FROM Договоры AS D " &
                                    "GROUP BY D.КодСубъектаРФ, D.КодВидПраваПользования " &
-                                   "HAVING D.КодВидПраваПользования='4') AS cntС, " &
+                                   "HAVING D.КодВидПраваПользования='4' AND D.КодСубъектаРФ= SL.КодСубъектаРФ) AS cntС, " &
                                     " (SELECT Round(Sum(D.SqrAll),5) AS SqrАренда " &
                                    "FROM Договоры AS D " &
                                    "GROUP BY D.КодСубъектаРФ, D.КодВидПраваПользования " &
-                                   "HAVING D.КодВидПраваПользования='4') AS sqrlС, " &
+                                   "HAVING D.КодВидПраваПользования='4' AND D.КодСубъектаРФ= SL.КодСубъектаРФ) AS sqrlС, " &
                                    "(SELECT Count(D.НомерДоговора) AS [Count-НомерДоговора] " &
                                    "FROM Договоры AS D " &
                                    "GROUP BY D.КодСубъектаРФ, D.КодВидПраваПользования " &
-                                   "HAVING D.КодВидПраваПользования='5') AS cntПС, " &
+                                   "HAVING D.КодВидПраваПользования='5' AND D.КодСубъектаРФ= SL.КодСубъектаРФ) AS cntПС, " &
                                    "(SELECT Round(Sum(D.SqrAll),5) AS SqrАренда " &
                                    "FROM Договоры AS D " &
                                    "GROUP BY D.КодСубъектаРФ, D.КодВидПраваПользования " &
-                                   "HAVING D.КодВидПраваПользования='5' ) AS sqrlПС " &
+                                   "HAVING D.КодВидПраваПользования='5' AND D.КодСубъектаРФ= SL.КодСубъектаРФ) AS sqrlПС " &
                                    "FROM Словарь_Лесничеств AS SL " &
                                    "WHERE (((SL.КодСубъектаРФ)=?)" &
                                    IIf(Параметры.codeLes <> "*", " AND ((SL.КодЛесничества)=?)", "") &
                                    ") " &
-                                   "GROUP BY 'По субъекту' " &
+                                   "GROUP BY 'По субъекту', SL.КодСубъектаРФ " &
                                    "ORDER BY SL.КодЛесничества;"
     Public bsGrid As BindingSource
     Private nameTable As String = "Статистика"
@@ -124,9 +125,12 @@ Public Class frmСтатистика
     Private Sub frmДоговоры_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         m_ВзятьДанные()
         ' With ORDER BY on the district code, the '00' summary row comes first, provided the
-        ' district codes sort after '00'. That row is then shown in bold.
-        Me.dtGrid.Rows(0).DefaultCellStyle.Font = New Font(dtGrid.Font, FontStyle.Bold)
-        Me.dtGrid.Rows(0).DefaultCellStyle.BackColor = Color.LightSteelBlue
+        ' district codes sort after '00'. That row is then shown in bold. A failed load, or a
+        ' region with no districts, leaves no rows.
+        If Me.dtGrid.Rows.Count > 0 Then
+            Me.dtGrid.Rows(0).DefaultCellStyle.Font = New Font(dtGrid.Font, FontStyle.Bold)
+            Me.dtGrid.Rows(0).DefaultCellStyle.BackColor = Color.LightSteelBlue
+        End If
         Me.Text = nameTable
     End Sub
 
