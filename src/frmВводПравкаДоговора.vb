@@ -616,7 +616,7 @@ Partial Public Class frmВводПравкаДоговора
             cmbox_РазработчОсвоен.SelectedIndex = -1
             cmbox_РазработчОсвоен.Text = ""
         End If
-        ' Строка 1170 (ДальГа) снова доступна без проекта освоения; RowPrePaint сам её не открывает
+        ' Строка 1170 (ДальГа) снова доступна без проекта освоения
         Try
             If checkbox_ДальГа.Checked And Not chbox_ПроектОсвоен.Checked And Not CheckBox_НеЛесные.Checked Then
                 Dim index_1_170 As Integer = ds.Tables("Характеристика").Rows.IndexOf(ds.Tables("Характеристика").Select("КодХарактеристики='1170'")(0))

@@ -9,8 +9,9 @@ Partial Public Class frmВводПравкаДоговора
 
  
     ''' <summary>
-    ''' These handlers only ever set ReadOnly to True and never clear it, so a row locked once stays
-    ''' locked when the checkboxes change later.
+    ''' These handlers only ever set ReadOnly to True, except for row 1170 here, which is opened
+    ''' again once ДальГа is checked while ПроектОсвоен and НеЛесные are not. Any other row locked
+    ''' once stays locked when the checkboxes change later.
     ''' </summary>
     Private Sub dtGrid_2_RowPrePaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPrePaintEventArgs) Handles dtGrid_2.RowPrePaint
         Try
@@ -54,6 +55,8 @@ Partial Public Class frmВводПравкаДоговора
             If K = "1170" And checkbox_ДальГа.Checked = True And CheckBox_НеЛесные.Checked = False Then
 
                 If chbox_ПроектОсвоен.Checked = False Then   'Дальняя подготовка - Объём заданий проекта освоения лесов на  подготовку лесосек  НЕНИЖЕ была опущена ниже на чекбокс Дальняя подготовка
+                    dtGrid_2.Rows(i).ReadOnly = False
+                    dtGrid_2.Rows(i).DefaultCellStyle.BackColor = Color.White
                     dtGrid_2.Rows(i).Cells("Наименование").Style.BackColor = Color.Coral
                     dtGrid_2.Rows(i).Cells("ЕдИзм").Style.BackColor = Color.Coral
                     dtGrid_2.Rows(i).Cells("КодСтроки").Style.BackColor = Color.Coral

@@ -138,7 +138,7 @@ Public Class ДоговорыТесты
         End Using
     End Sub
 
-    ' J08: раздел 2 — строки сводятся в итоги, площадь 1100 сохраняется в SqrAll договора.
+    ' J08: раздел 2 — строки сводятся в итоги, площадь 1100 сохраняется в SqrAll договора; строка 1170 открыта при дальней подготовке.
     <Fact>
     Public Sub Раздел2_ИтогиИПлощадьДоговора()
         Using с As New Среда
@@ -161,6 +161,11 @@ Public Class ДоговорыТесты
             Assert.Equal(60.5, CDbl(с.Выполнить("SELECT Значение FROM Характеристика WHERE КодХарактеристики = '1100'")))
             Assert.Equal(60.5, CDbl(с.Выполнить("SELECT SqrAll FROM Договоры WHERE НомерДоговора = '15-А'")))
             Assert.Empty(с.Сообщения)
+            ' Строка 1170 закрыта без дальней подготовки и открывается, когда её отмечают
+            Assert.True(Строка(ф.dtGrid_2, "1170").ReadOnly)
+            ф.checkbox_ДальГа.Checked = True
+            ф.dtGrid_2.Refresh()
+            Assert.False(Строка(ф.dtGrid_2, "1170").ReadOnly)
         End Using
     End Sub
 
