@@ -51,11 +51,12 @@ Module L_program
 #Region "Убиваем Excel"
     Public Sub KillEXCEL()
         Dim processes() As Process
-        ' Ends every process named Excel, including workbooks the user opened outside this
-        ' program, and any unsaved work is lost.
+        ' Ends every process named Excel that shows no window: an instance started by a report
+        ' and left hidden. Workbooks the user has open, and a report already made visible, keep
+        ' their window and run on.
         processes = Process.GetProcessesByName("Excel")
         For Each myproc As Process In processes
-            myproc.Kill()
+            If myproc.MainWindowHandle = IntPtr.Zero Then myproc.Kill()
         Next
     End Sub
 #End Region

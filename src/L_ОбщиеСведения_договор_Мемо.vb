@@ -150,7 +150,7 @@ Partial Module L_Аналитика
                     MsgBox("Файл с именем 6-ОИП_Договоры_1_ОбщиеСведения.xlsx открыт. Закройте файл и повторите операцию.")
                 Else
                     MsgBox(Err.Number & ": " & ex.Message) 'Выводим ошибку
-                    KillEXCEL() 'закрываем все Excel'и
+                    KillEXCEL() 'закрываем скрытые Excel'и
                 End If
                 cnADO.Close()
                 L_Выполнение_ПБ.Close()
